@@ -1,0 +1,75 @@
+Option Explicit On
+Imports System.Security.Cryptography
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Imaging
+Imports System.Diagnostics
+Imports System.Math
+Imports System.Windows.Forms.CheckedListBox
+Imports System.Windows.Forms.ListBox
+Imports BetterFolderBrowserNS
+Imports System.Threading.Thread
+Imports BetterFolderBrowser
+Imports System.Net.Sockets
+
+Partial Friend Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private components As System.ComponentModel.IContainer
+    ''' <summary>
+    ''' VB array sizes are upper bounds, so each corner array holds five slots, indexes 0 through 4.
+    ''' </summary>
+    Public corner_x(4) As Double
+    Public corner_y(4) As Double
+    Dim bmp As Bitmap
+    ''' <summary>
+    ''' Indexes run 0 to 256, so every 8-bit gray level from 0 to 255 has an entry, with one spare.
+    ''' </summary>
+    Dim col_balance(256) As Double 'コントラスト補正用データ
+    Dim uux(4) As Double
+    Dim vvx(4) As Double
+    Dim uuy(4) As Double
+    Dim vvy(4) As Double
+    Dim aa(4) As Double
+    Dim bb(4) As Double
+    Public border_x(75, 2) As Integer
+    Dim b_or_w(500, 25) As Short
+    ''' <summary>
+    ''' The row bound of 500 matches b_or_w, so both arrays share the same index range.
+    ''' </summary>
+    Public groupe(500, 3) As Short
+    '【20200324】2500件から500件に変える
+    Public seikai_blank_filenam As String = ""
+    Dim org_f_9 As String = "JPEG(*.jpg)|*.jpg|ビットマップ(*.bmp)|*.bmp|PNG(*.png)|*.png|tif(*.tif*)|*.tif*|pdf(*.pdf)|*.pdf|zip(*.zip)|*.zip"
+    ''' <summary>
+    ''' The pattern "*.tif*" matches both .tif and .tiff files.
+    ''' </summary>
+    Dim org_f_10 As String = "*.bmp;*.jpg;*.jpeg;*.png;*.tif*;*.pdf;*.zip"
+    Dim tyudan_flg As Boolean = False
+    Dim appdatafolder As String = "ApplicationData"
+    Public jouken_kosu As Integer = 0
+    Public jouken_tuki_mondai_groupe(20) As Integer
+    Public jouken_mondai_groupe(20, 2) As Integer
+    Dim pass__ As String = ""
+    Dim dialog4_show_count As Integer = 0
+    Dim II0OIoO0Oo1l1I0OIo As String = "0"
+    Dim bmp_set_flg As Boolean = False
+    Dim kaiki_x(100) As Integer
+    Dim kaiki_y(100) As Integer
+    Dim sekisann_maisu As Integer = 0
+    Dim get_pos_cnt As Integer = 0
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
+        ' Managed members are released only on explicit disposal, because on the finalizer path
+        ' they may already have been collected.
+        If Disposing Then
+            If components IsNot Nothing Then components.Dispose()
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+
+End Class
