@@ -596,7 +596,7 @@ owari:
         End If
     End Function
 
-    Private Sub make_saving_folder()
+    Friend Sub make_saving_folder()
         '無いときは作成する
         Dim dir As String
 

@@ -478,6 +478,47 @@ ERR_:
         On Error GoTo 0
     End Function
 
+    ''' <summary>
+    ''' Writes the key and points in the layout read_seikai_data_file reads back.
+    ''' </summary>
+    Friend Sub save_seikai_data_save(ByVal fn As String)
+        Dim i As Integer
+
+        FileClose(1)
+        FileOpen(1, fn, OpenMode.Output)
+        WriteLine(1, id_keta)
+        WriteLine(1, border_count)
+        For i = 1 To border_count
+            WriteLine(1, border_x(i, 1), border_x(i, 2))
+        Next
+        WriteLine(1, ListBox1.Items.Count)
+        For i = 0 To ListBox1.Items.Count - 1
+            WriteLine(1, ListBox1.Items(i))
+        Next
+        WriteLine(1, groupe_count)
+        For i = 1 To groupe_count
+            WriteLine(1, groupe(i, 1), groupe(i, 2), groupe(i, 3))
+        Next
+        WriteLine(1, "hsv", col_r, col_g, col_b)
+        ' The field read into tmp_border.
+        WriteLine(1, "")
+        WriteLine(1, ComboBox2.SelectedIndex)
+        WriteLine(1, jouken_kosu)
+        For i = 1 To 20
+            WriteLine(1, jouken_tuki_mondai_groupe(i), jouken_mondai_groupe(i, 1), jouken_mondai_groupe(i, 2))
+        Next
+        FileClose(1)
+    End Sub
+
+    Private Sub LinkLabel13_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel13.LinkClicked
+        set_groupe_data()
+    End Sub
+
+    Private Sub LinkLabel5_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel5.LinkClicked, ToolStripMenuItem1.Click
+        dlgSave.Filter = "正解情報(*.mrkn)|*.mrkn"
+        If dlgSave.ShowDialog() = DialogResult.OK Then save_seikai_data_save(dlgSave.FileName)
+    End Sub
+
     Public Shared Function CreateImage(ByVal filename As String) As System.Drawing.Image
         Dim fs As New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(fs)

@@ -85,6 +85,10 @@ PR4:
         Me.Close()
         End
 	End Sub
+
+    Private Sub LinkLabel12_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel12.LinkClicked, 終了EToolStripMenuItem.Click, 終了EToolStripMenuItem1.Click, 終了EToolStripMenuItem6.Click
+        end_()
+    End Sub
 	
 	
 	Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -104,7 +108,7 @@ PR4:
 			TextBox9.Text = 81
 		End If
 	End Sub
-	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 		disp_seikai_set(False)
 		' An empty name runs open_seikai. Otherwise read_seikai runs with the stored name.
 		If seikaifilenam = "" Then
@@ -120,9 +124,18 @@ PR4:
 		DrawPage(e.Graphics)
 	End Sub
 	
-	Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, Button4.Click
 		TabControl1.Hide()
 	End Sub
+
+    Private Sub LinkLabel16_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel16.LinkClicked
+        TabControl1.Show()
+    End Sub
+
+    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
+        ' DrawPage marks the black level of TextBox6 on PictureBox1.
+        PictureBox1.Refresh()
+    End Sub
 	
 	
 	Private Sub read_kaitou_data()

@@ -1187,5 +1187,73 @@ Partial Friend Class Form1
         RadioButton6.Checked = Not last_mode
     End Sub
 
+    ''' <summary>
+    ''' The examinee's ID: id_keta digits in columns 1 to id_keta, rows 3 to 12 standing for the
+    ''' digits 0 to 9. A column with no mark or more than one gives "*".
+    ''' </summary>
+    Private Function get_id() As String
+        Dim i As Integer, j As Integer, n As Integer, d As Integer
+
+        get_id = ""
+        For i = 1 To id_keta
+            n = 0
+            For j = 3 To 12
+                If cell_chk(i, j, RadioButton13.Checked) = -1 Then
+                    n = n + 1
+                    d = j - 3
+                End If
+            Next
+            If n = 1 Then get_id = get_id & CStr(d) Else get_id = get_id & "*"
+        Next
+    End Function
+
+    Private Sub LinkLabel15_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel15.LinkClicked
+        saiten_2(True)
+        LinkLabel17.Enabled = True
+        LinkLabel18.Enabled = True
+    End Sub
+
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
+        tyudan_flg = True
+    End Sub
+
+    Private Sub LinkLabel18_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel18.LinkClicked
+        Form5.Show()
+    End Sub
+
+    Private Sub LinkLabel8_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel8.LinkClicked
+        GroupBox15.Show()
+    End Sub
+
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
+        GroupBox15.Hide()
+    End Sub
+
+    Private Sub LinkLabel22_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel22.LinkClicked
+        MsgBox("・黒い外枠が用紙の上下左右の余白の内側に見つからない。" + vbCrLf +
+               "・最下行のマーク（1・3・4列目、ID欄の次の列、各解答欄の最初と最後の列）が塗られていない。" + vbCrLf +
+               "・用紙の種類（行数・列数）が設定と違う。" + vbCrLf +
+               "・左下の角より左の欄外に汚れや書き込みがある。", MsgBoxStyle.OkOnly, LinkLabel22.Text)
+    End Sub
+
+    Private Sub LinkLabel23_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel23.LinkClicked
+        MsgBox("・用紙が約7度を超えて傾いて読み取られている。" + vbCrLf +
+               "・用紙の端や外枠が切れて読み取られている。" + vbCrLf +
+               "・読み取りが薄すぎる、または濃すぎる（「黒」の判定は設定で変えられます）。" + vbCrLf +
+               "・左下の角より左の欄外に影やごみが写っている。", MsgBoxStyle.OkOnly, LinkLabel23.Text)
+    End Sub
+
+    Private Sub LinkLabel4_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
+        MsgBox("用紙の種類は次の4つです（列数×行数）。" + vbCrLf +
+               "A4 用 74×33、B5 用 59×30、A5 用 50×23、A5縦置き 36×33" + vbCrLf +
+               "正解の読取りでは最下行のマークから種類を判定します。" + vbCrLf +
+               "答案は正解と同じ種類の用紙にしてください。", MsgBoxStyle.OkOnly, LinkLabel4.Text)
+    End Sub
+
+    Private Sub LinkLabel17_LinkClicked(sender As Object, e As EventArgs) Handles LinkLabel17.LinkClicked, LinkLabel6.LinkClicked, Button3.Click
+        ' The folder goes in double quotes, so its backslashes reach the file window.
+        Process.Start("explorer.exe", Chr(34) & Form3.Label1.Text & Chr(34))
+    End Sub
+
 
 End Class

@@ -172,28 +172,6 @@ Partial Class Form1
 
     End Function
 
-    '回帰線表示
-    Private Sub kaiki_line(ByVal syu As Integer)
-
-        Dim g As Graphics
-        Dim suu As Integer
-
-        g = pctSource.CreateGraphics
-        suu = 100
-        ' For sides 2 and 4 the arrays are passed in swapped order, because the side scans stored
-        ' rows in kaiki_x and columns in kaiki_y.
-        If syu = 1 Then
-            for_kaiki_line(aa(1), bb(1), kaiki_x, kaiki_y, 0.01, 0.05)
-        ElseIf syu = 3 Then
-            for_kaiki_line(aa(3), bb(3), kaiki_x, kaiki_y, 0.01, 0.05)
-        ElseIf syu = 2 Then
-            for_kaiki_line(aa(2), bb(2), kaiki_y, kaiki_x, 0.01, 0.05)
-        Else
-            for_kaiki_line(aa(4), bb(4), kaiki_y, kaiki_x, 0.01, 0.05)
-        End If
-
-    End Sub
-
     Private Function get_angle_new(ByVal seikai_gazou_or_not As Boolean) As Integer
 
         Dim i As Integer, j As Integer, k As Integer
@@ -768,6 +746,15 @@ skip1:
         hyou_tate_su = Val(TextBox8.Text)
 
 
+    End Sub
+
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        If cmbo_path = True Then
+            cmbo_path = False
+            Exit Sub
+        End If
+        ComboBox2.SelectedIndex = ComboBox1.SelectedIndex
+        cmbo_path = False
     End Sub
 
     ''' <summary>

@@ -266,6 +266,29 @@ ii:
     End Sub
 
 
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+        version_text = Trim(Mid(Me.Text, InStr(Me.Text, "Ver")))
+    End Sub
+
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click, 保存設定OToolStripMenuItem.Click
+        Me.Enabled = False
+        Form3.Top = CInt(Me.Top + Me.Height / 2)
+        Form3.Left = CInt(Me.Left + Me.Width / 2)
+        Form3.Show()
+    End Sub
+
+    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+        pass_ope()
+    End Sub
+
+    Private Sub ライセンスキーについてLToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ライセンスキーについてLToolStripMenuItem.Click, ライセンスキーについてLToolStripMenuItem3.Click
+        GroupBox14.Visible = True
+    End Sub
+
+    Private Sub Version_Click(sender As Object, e As EventArgs) Handles マーくんVer44についてAToolStripMenuItem2.Click
+        MsgBox(version_text & vbCrLf & Label17.Text)
+    End Sub
+
     Private Sub Button10_MouseMove(sender As Object, e As MouseEventArgs) Handles Button10.MouseMove
         Button10.Cursor = Cursors.Default
     End Sub

@@ -57,6 +57,19 @@ Partial Friend Class Form1
     Dim kaiki_y(100) As Integer
     Dim sekisann_maisu As Integer = 0
     Dim get_pos_cnt As Integer = 0
+    Public groupe_count As Integer, kekka_su As Integer
+    Public groupe_cng As Boolean, haiten_ok As Boolean
+    Dim markunifofile_name As String, tit As String
+    Dim grid_flg As Boolean, t_f_flg As Boolean, auto_black_ok As Boolean, b_flg As Boolean, open_seika_flg As Boolean
+    Dim pctsource_size As Integer, start_form_width As Integer, start_form_height As Integer
+    Dim color_h As Integer, color_s As Integer, color_v As Integer, col_r As Integer, col_g As Integer, col_b As Integer
+    Dim def_white As Double
+    Const Integer0 As Integer = 0
+    Const String0 As String = "0"
+    Const ColorComponentValue As Integer = 255
+    Const col_balance_MAX_SU As Integer = 255
+    ' What chk_gyou writes for an unmarked cell.
+    Const shiro_moji As String = "0"
 
     Public Sub New()
         InitializeComponent()
