@@ -148,8 +148,7 @@ Partial Friend Class Form1
             Exit Sub
         End If
 
-        ' Image.FromFile keeps the file open for as long as the image is in use.
-        pctSource.Image = Image.FromFile(parameter)
+        pctSource.Image = CreateImage(parameter)
         index_to_bmp()
         If const_borderflg = True Then
             set_const_border(Me.ComboBox1.SelectedIndex)
@@ -525,6 +524,15 @@ ERR_:
         fs.Close()
         Return img
     End Function
+
+    ''' <summary>
+    ''' Saves through a FileStream, which takes the same paths as the program's other file IO.
+    ''' </summary>
+    Public Shared Sub SaveImage(ByVal img As System.Drawing.Image, ByVal filename As String, ByVal format As System.Drawing.Imaging.ImageFormat)
+        Dim fs As New System.IO.FileStream(filename, System.IO.FileMode.Create)
+        img.Save(fs, format)
+        fs.Close()
+    End Sub
 
     Private Sub load_seikai()
 

@@ -190,7 +190,7 @@ Partial Friend Class Form1
         End While
         fnam = (Form3.Label1.Text & "\" & ss & ".jpg")
 
-        pctSource.Image.Save(fnam, System.Drawing.Imaging.ImageFormat.Jpeg)
+        SaveImage(pctSource.Image, fnam, System.Drawing.Imaging.ImageFormat.Jpeg)
 
         Call get_angle_new(True)
 
@@ -347,11 +347,11 @@ Partial Friend Class Form1
         Select Case v
 
             Case 1
-                bmp.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                bmp = rotate_flip(bmp, RotateFlipType.Rotate270FlipNone)
             Case 3
-                bmp.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                bmp = rotate_flip(bmp, RotateFlipType.Rotate90FlipNone)
             Case 4
-                bmp.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                bmp = rotate_flip(bmp, RotateFlipType.Rotate180FlipNone)
         End Select
         pctSource.Image = bmp
 
@@ -462,7 +462,7 @@ L4:
 
                 f = seichi_flg
                 If f = True Then Exit While
-                bmp.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                bmp = rotate_flip(bmp, RotateFlipType.Rotate270FlipNone)
                 pctSource.Image = bmp
                 Call get_def_black()
                 GC.Collect()

@@ -341,6 +341,16 @@ Partial Friend Class Form1
         Exit Sub
     End Sub
 
+    ''' <summary>
+    ''' Turns a bitmap as RotateFlip does. libgdiplus (Mono) crashes turning a 24-bit bitmap in
+    ''' place, so the turn is made on a 32-bit copy and comes back as 24-bit.
+    ''' </summary>
+    Private Shared Function rotate_flip(ByVal b As Bitmap, ByVal t As RotateFlipType) As Bitmap
+        Dim c As Bitmap = b.Clone(New Rectangle(0, 0, b.Width, b.Height), Drawing.Imaging.PixelFormat.Format32bppArgb)
+        c.RotateFlip(t)
+        Return c.Clone(New Rectangle(0, 0, c.Width, c.Height), Drawing.Imaging.PixelFormat.Format24bppRgb)
+    End Function
+
     Private Function rotate_() As Boolean
 
         ' The rotation invalidates the fitted angle, so cell_chk returns -999 until the angle is
@@ -348,7 +358,7 @@ Partial Friend Class Form1
         get_angle_flg = False '角度を求めない
         draw_lbl_flg = False
         '画像を縦、横回転
-        bmp.RotateFlip(System.Drawing.RotateFlipType.Rotate270FlipNone)
+        bmp = rotate_flip(bmp, System.Drawing.RotateFlipType.Rotate270FlipNone)
         pctSource.Image = bmp
 
         Return False
@@ -540,7 +550,7 @@ L0:
         'バックアップ「前」を保存する
         w_title = Path.ChangeExtension(w_title, "jpg")
         ' This copy is saved before any orange outlines are drawn. The copy at 536 includes them.
-        pctSource.Image.Save(w_title, Drawing.Imaging.ImageFormat.Jpeg)
+        SaveImage(pctSource.Image, w_title, Drawing.Imaging.ImageFormat.Jpeg)
         seikai_blank_filenam = w_title
 
         seikai_moji = ""
@@ -560,7 +570,7 @@ L0:
             Application.DoEvents()
         Next
 
-        fnam = seikaifilenam
+        fnam = Path.GetFileName(seikaifilenam)
         Do
             ' Keeps only the text after the last backslash.
             ii = InStr(fnam, "\", CompareMethod.Binary)
@@ -585,7 +595,7 @@ L0:
 
         'バックアップ「後」を保存する
         fnam = Path.ChangeExtension(fnam, "jpg")
-        pctSource.Image.Save(fnam, Drawing.Imaging.ImageFormat.Jpeg)
+        SaveImage(pctSource.Image, fnam, Drawing.Imaging.ImageFormat.Jpeg)
         parameter = fnam
         message = ("模範解答(正解)の画像を読み取りました。" & vbCrLf)
         message = message & vbCrLf & "引き続き配点を入力する場合は「配点」" & vbCrLf & vbCrLf

@@ -1110,7 +1110,7 @@ Partial Friend Class Form1
 
                 If RadioButton18.Checked = True Then
 
-                    moji = test_file_name
+                    moji = Path.GetFileName(test_file_name)
                     jj = Len(moji)
 
                     ' Strip the directory or drive, then the extension; C:\scan\p1.jpg becomes p1.
@@ -1143,7 +1143,7 @@ Partial Friend Class Form1
                         GoTo 1015
                     End If
 
-                    pctSource.Image.Save(last_img_name1, ImageFormat.Jpeg)
+                    SaveImage(pctSource.Image, last_img_name1, ImageFormat.Jpeg)
                 End If
 
             Next ii

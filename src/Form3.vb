@@ -18,8 +18,8 @@ Public Class Form3
     End Sub
 
     Private Sub Form3_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Form1.Enabled = True
         If e.CloseReason = CloseReason.UserClosing Then
+            Form1.Enabled = True
             e.Cancel = True
             Hide()
         End If
