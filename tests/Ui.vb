@@ -36,6 +36,8 @@ Friend Module Ui
         If ui_thread IsNot Nothing Then Return
         Home = Path.Combine(Path.GetTempPath(), "solveza-tests-" & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(Home)
+        ' Mono's file dialogs start in the last folder they kept, which an earlier run removed.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "mwf_config"))
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Home, "config"))
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Home, "data"))
         Directory.SetCurrentDirectory(Path.GetDirectoryName(GetType(solveza.Form1).Assembly.Location))
@@ -62,12 +64,16 @@ Friend Module Ui
         If F Is Nothing Then F = Application.OpenForms.OfType(Of solveza.Form1)().FirstOrDefault()
         For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not w.Visible OrElse Not w.Modal OrElse busy.Contains(w) Then Continue For
+            ' The answer runs after this tick: Mono holds the timer while its Tick runs, so a
+            ' window the answer opens could not be answered from inside it.
             busy.Add(w)
-            Try
-                Answer(w)
-            Finally
-                busy.Remove(w)
-            End Try
+            w.BeginInvoke(Sub()
+                              Try
+                                  Answer(w)
+                              Finally
+                                  busy.Remove(w)
+                              End Try
+                          End Sub)
         Next
         ' The start ends with Form3 shown over a disabled main window.
         If F IsNot Nothing AndAlso Not ready.IsSet AndAlso solveza.My.MyProject.Forms.Form3.Visible Then
@@ -146,9 +152,22 @@ Friend Module Ui
         Return CType(F.Invoke(work), T)
     End Function
 
+    ''' <summary>Waits until the condition, checked on the program's thread, holds.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean))
+        For i = 1 To 300
+            If Run(condition) Then Return
+            Thread.Sleep(100)
+        Next
+        Throw New TimeoutException()
+    End Sub
+
     ''' <summary>Calls a member of Form1 that the program keeps private.</summary>
     Public Function Calls(name As String, ParamArray args As Object()) As Object
-        Return GetType(solveza.Form1).GetMethod(name, Flags).Invoke(F, args)
+        Return CallOn(F, name, args)
+    End Function
+
+    Public Function CallOn(target As Object, name As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(name, Flags).Invoke(target, args)
     End Function
 
     Public Function Field(name As String) As Object
