@@ -810,8 +810,8 @@ skip1:
         If file_syu = "pdf" Then
             Dim strOS As String = My.Computer.Info.OSFullName
             ' Reads the version from characters 18 to 20. "Microsoft Windows 10 Pro" gives 10 and
-            ' "Microsoft Windows 7 ..." gives 7. Shorter names make Substring throw.
-            If strOS.Substring(0, 17) = "Microsoft Windows" Then
+            ' "Microsoft Windows 7 ..." gives 7. Other systems skip the check.
+            If strOS.StartsWith("Microsoft Windows") Then
                 If Val(strOS.Substring(18, 3)) < 10 Then
                     MsgBox("この手続き(PDFから画像を抽出)は Windows 10 以上以外では行えません。")
                     multiimage_to_img = -1
@@ -831,8 +831,9 @@ skip1:
         multiimage_to_img = 0
         answer = pdf_file_path.Trim
         p.StartInfo.FileName = spare
-        ' Arguments start with a comma: input path, true or false, then the output folder.
-        p.StartInfo.Arguments = "," & answer & "," & seikai_or_not_char & "," & out_folder & "\tmp" & Str(i).Trim
+        ' Arguments start with a comma: input path, true or false, then the output folder, all in
+        ' double quotes so that the helper gets them whole.
+        p.StartInfo.Arguments = Chr(34) & "," & answer & "," & seikai_or_not_char & "," & out_folder & "\tmp" & Str(i).Trim & Chr(34)
         SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H43)
         p.Start()
         ' Blocks the form until the helper exits. The exit code is later replaced by the image
