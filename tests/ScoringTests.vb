@@ -14,12 +14,18 @@ Public Class ScoringTests
 
     ''' <summary>Scores the files through LinkLabel15 and returns the lines of the new 採点結果.csv.</summary>
     Friend Shared Function Score(ParamArray files As String()) As String()
+        Return Score(files, Nothing)
+    End Function
+
+    ''' <summary>The same, giving the lines of the new 分析データ.csv too.</summary>
+    Friend Shared Function Score(files As String(), ByRef analysis As String()) As String()
         Dim run = Ui.Run(Function() solveza.My.MyProject.Forms.Form3.Label1.Text)
-        Dim before = If(Directory.Exists(run), Directory.GetFiles(run, "*採点結果.csv"), {})
+        Dim before = If(Directory.Exists(run), Directory.GetFiles(run, "*.csv"), {})
         Ui.ExpectFiles(files)
         Ui.Run(Sub() Ui.Calls("LinkLabel15_LinkClicked", F.LinkLabel15, Nothing))
-        Dim csv = Directory.GetFiles(run, "*採点結果.csv").Except(before).Single()
-        Return File.ReadAllLines(csv, Text.Encoding.Default)
+        Dim added = Directory.GetFiles(run, "*.csv").Except(before).ToList()
+        analysis = File.ReadAllLines(added.Single(Function(f) f.EndsWith("分析データ.csv")), Text.Encoding.Default)
+        Return File.ReadAllLines(added.Single(Function(f) f.EndsWith("採点結果.csv")), Text.Encoding.Default)
     End Function
 
     <Fact>
@@ -29,7 +35,9 @@ Public Class ScoringTests
         Dim right = Sheets.Save(Sheets.Draw(KeyTests.KeyRows, "12345"), Path.Combine(folder, "right.png"))
         Dim wrong = Sheets.Save(Sheets.Draw(WrongRows(), "67890"), Path.Combine(folder, "wrong.png"))
         Dim blank = Sheets.Save(New Bitmap(1600, 1100), Path.Combine(folder, "blank.png"))
-        Dim lines = Score(right, wrong, blank)
+        Dim analysis As String() = Nothing
+        Dim lines = Score({right, wrong, blank}, analysis)
+        Assert.Equal(2, analysis.Length)
         Assert.Equal(3, lines.Length)
         Dim a = lines(1).Split(","c), b = lines(2).Split(","c)
         Assert.Equal("12345", a(1))
@@ -43,8 +51,7 @@ Public Class ScoringTests
         Ui.Run(Sub()
                    Dim run = solveza.My.MyProject.Forms.Form3.Label1.Text
                    Assert.Contains("blank.png", File.ReadAllText(run & "\err_log.csv", Text.Encoding.Default))
-                   Assert.Equal(2, Directory.GetFiles(run, "a_result_of_*.jpg").Length)
-                   Assert.Equal(2, IO.File.ReadAllLines(Directory.GetFiles(run, "*分析データ.csv").Single()).Length)
+                   Assert.True(IO.File.Exists(run & "\a_result_of___right.jpg") AndAlso IO.File.Exists(run & "\a_result_of___wrong.jpg"))
                    Dim grid = solveza.My.MyProject.Forms.Form5.DataGridView1
                    Dim rows = grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
                    Assert.Contains("12345", rows)
