@@ -151,7 +151,7 @@ Partial Friend Class Form1
 
 1000:
 
-        If Strings.Right(RTrim(LTrim(Form3.TextBox2.Text)), 1) = "\" Then
+        If Strings.Right(RTrim(LTrim(Form3.Label1.Text)), 1) = "\" Then
             last_pnt_name1 = Form3.Label1.Text + last_pnt_name
         Else
             last_pnt_name1 = Form3.Label1.Text + "\" + last_pnt_name

@@ -60,8 +60,9 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Public Sub Settings_panel_and_licence_box_open_and_close()
+    Public Sub Settings_panel_licence_box_and_version_open_and_close()
         KeyTests.Prepare()
+        Ui.Messages.Clear()
         Ui.Run(Sub()
                    Ui.Calls("LinkLabel16_LinkClicked", F.LinkLabel16, Nothing)
                    Assert.True(F.TabControl1.Visible)
@@ -72,6 +73,8 @@ Public Class MenuTests
                    Assert.True(F.GroupBox14.Visible)
                    F.Button7.PerformClick()
                    Assert.False(F.GroupBox14.Visible)
+                   Ui.Calls("Version_Click", Nothing, Nothing)
+                   Assert.Equal("Ver4.8" & vbCrLf & F.Label17.Text, Ui.Messages.Last())
                End Sub)
     End Sub
 End Class

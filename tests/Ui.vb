@@ -84,7 +84,7 @@ Friend Module Ui
 
     Private Sub Answer(w As Form)
         Dim text As String = TryCast(w.GetType().GetField("msgbox_text", Flags)?.GetValue(w), String)
-        If text IsNot Nothing Then Messages.Add(text) : File.AppendAllText(Path.Combine(Home, "messages.log"), text & vbLf)
+        If text IsNot Nothing Then Messages.Add(text)
         For Each a In answers.ToList()
             If a(w) Then
                 answers.Remove(a)
