@@ -174,10 +174,6 @@ Friend Module Ui
         Return GetType(solveza.Form1).GetField(name, Flags).GetValue(F)
     End Function
 
-    Public Sub SetField(name As String, value As Object)
-        GetType(solveza.Form1).GetField(name, Flags).SetValue(F, value)
-    End Sub
-
     ''' <summary>A fresh folder under the test home.</summary>
     Public Function NewFolder(name As String) As String
         Start()
