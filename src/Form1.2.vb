@@ -530,8 +530,8 @@ owari:
             Me.Width = n
 
         End If
-        start_form_width = Me.Height
-        start_form_height = Me.Width
+        start_form_width = Me.Width
+        start_form_height = Me.Height
 
         Input(1, st)     '連続動作 する
         ' Any nonzero value checks the box, and blank text reads as 0.

@@ -326,6 +326,7 @@ Partial Friend Class Form1
         ' Only 0 to 11 borders are accepted.
         If border_count < 0 Or border_count > 11 Then
             MsgBox("ファイルに誤りがあります。続行できません。")
+            FileClose(1)
             Exit Function
         End If
 
@@ -411,6 +412,9 @@ ERR5:
 
         ' Every EOF check jumps to ERR3, so a shorter file still loads the template with whatever
         ' conditions were read.
+        If EOF(1) = True Then
+            GoTo ERR3
+        End If
         Input(1, jouken_kosu)
         If EOF(1) = True Then
             GoTo ERR3
@@ -520,9 +524,13 @@ ERR_:
 
     Public Shared Function CreateImage(ByVal filename As String) As System.Drawing.Image
         Dim fs As New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        ' An image read from a stream needs that stream for its whole life, so a copy is
+        ' returned and the file is closed.
         Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+        Dim copy As New System.Drawing.Bitmap(img)
+        img.Dispose()
         fs.Close()
-        Return img
+        Return copy
     End Function
 
     ''' <summary>
@@ -589,7 +597,7 @@ ERR_:
         If fnam = kind0 Then
         Else
             seikaifilenam = kind0
-            pctSource.Image = Image.FromFile(kind0)
+            pctSource.Image = CreateImage(kind0)
 
             bmp = pctSource.Image
             index_to_bmp()

@@ -34,6 +34,7 @@ Partial Friend Class Form1
         pctSource.Refresh()
         Call disp_seikai_set(False)
         bmp_w = New Bitmap(pctSource.Width, pctSource.Height)
+        bmp_w.Dispose()
         bmp_w = pctSource.Image
         g = Graphics.FromImage(pctSource.Image)
         Call disp_seikai_set(True)
@@ -252,10 +253,12 @@ Partial Friend Class Form1
         End If
 
         'コーナーを得る
+        ' Without corners the patches below cannot be read, so the sheet goes straight to the
+        ' upright check at L4, which measures again and reports it.
         If get_corner() = -1 Then
             err_log_flg = True
             chk = 5 '用紙が検出できない
-
+            GoTo L4
         End If
 
         ' Each corner patch is one hundredth of the sheet width by one seventy-fourth of its
@@ -359,6 +362,7 @@ Partial Friend Class Form1
         If get_corner() = -1 Then
             err_log_flg = True
             chk = 5 '用紙が検出できない
+            GoTo L4
         End If
 
 
@@ -654,10 +658,10 @@ L1:
         takasa = Int(g * (uy + vy))
         penMyPen.Width = 4
         g2.DrawRectangle(penMyPen, rect_left, rect_top, wk, takasa)
-        penMyPen.Dispose()
-        g2.Dispose()
 
 L1:
+        penMyPen.Dispose()
+        g2.Dispose()
         Exit Sub
 L0:
         ' After the message, End stops the whole application, not just this routine.

@@ -51,7 +51,7 @@ Partial Friend Class Form1
                 ux = 1
                 uy = b
                 ux = 1 / Sqrt(ux * ux + uy * uy)
-                uy = uy / Sqrt(ux * ux + uy * uy)
+                uy = b * ux
             Case 2 '枠上下のx座標と1列目のx座標のずれは補正は行わない。
                 For i = 0 To 100 - 1
                     For ii = i + 1 To 100
@@ -329,7 +329,9 @@ Partial Friend Class Form1
             Dim dst As New Bitmap(orig.Width, orig.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             Dim gr As Graphics = Graphics.FromImage(dst)
             gr.DrawImage(orig, r)
+            gr.Dispose()
             pctSource.Image = dst '古いフォーマットを24ビットのビットマップに変換する。
+            orig.Dispose()
             pctSource.Refresh()
         Else
             pctSource.Image = img '24ビット(R8、G8、B8)
@@ -420,7 +422,7 @@ Partial Friend Class Form1
                 ten(100 + i) = kp
             Next
             '大きいのを大小順並べ替え
-            For i As Integer = 101 To 200
+            For i As Integer = 1 To 200
                 For ii As Integer = i + 1 To 200
                     kp = ten(i)
                     If kp < ten(ii) Then
@@ -852,6 +854,9 @@ L0:
             g_.DrawLine(Pens.Black, tate_1 + 2, tate, tate_1 + 2, yoko_1)
 
         Next
+        seikai_lbl_font.Dispose()
+        black_lbl_font.Dispose()
+        seikai_lbl_brush.Dispose()
     End Sub
 
 #End Region

@@ -329,6 +329,7 @@ PR4:
         Dim neko As RectangleF
         neko = New RectangleF(0, 0, CType(k * bf.Width, Single), CType(k * bf.Height, Single))
         g.DrawImage(bf, neko)
+        g.Dispose()
         pctSource.Image = b01
         bf.Dispose()
         filesize = ch_pic

@@ -245,8 +245,9 @@ Partial Friend Class Form1
         test_last_file_name = ""
 
         ' HWND_TOPMOST (−1) followed by HWND_NOTOPMOST (−2) raises the form without leaving it
-        ' pinned above other windows. 67 combines SWP_NOSIZE, SWP_NOMOVE and SWP_SHOWWINDOW.
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 1)
+        ' pinned above other windows. 3 combines SWP_NOSIZE and SWP_NOMOVE, and 67 adds
+        ' SWP_SHOWWINDOW.
+        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
         SetWindowPos(Me.Handle.ToInt32, -2, 0, 0, 0, 0, 67)
 
         ReDim d_tuki_mondai(groupe_count)
@@ -363,6 +364,7 @@ Partial Friend Class Form1
 
                 ProgressBar1.Value = 0
 
+                If g_img IsNot Nothing Then g_img.Dispose()
                 g_img = Graphics.FromImage(bmp)
                 get_def_black()
 
@@ -409,6 +411,7 @@ Partial Friend Class Form1
                         End If
 
                         err_log_flg = True
+                        If Dir(Form3.Label1.Text, vbDirectory) = "" Then MkDir(Form3.Label1.Text)
                         FileOpen(2, last_errs_name1, OpenMode.Append)
                         PrintLine(2, test_file_name + " が読み取れません")
                         FileClose(2)
@@ -428,6 +431,7 @@ Partial Friend Class Form1
                     End If
 
                     err_log_flg = True
+                    If Dir(Form3.Label1.Text, vbDirectory) = "" Then MkDir(Form3.Label1.Text)
                     FileOpen(2, last_errs_name1, OpenMode.Append)
                     PrintLine(2, test_file_name + " が読み取れません")
                     FileClose(2)
@@ -470,6 +474,7 @@ Partial Friend Class Form1
                 ' and sets the grid row count on first setup.
                 bmp = New Bitmap(pctSource.Image)
                 flg = True
+                g_img.Dispose()
                 g_img = Graphics.FromImage(bmp)
                 kekka_su = kekka_su + 1
 
@@ -915,16 +920,16 @@ Partial Friend Class Form1
                 ' open.
                 FileClose(1)
 
-                FileOpen(1, last_pnt_name1, OpenMode.Append)
-
                 wkt = Form3.Label1.Text
                 If Dir(wkt, vbDirectory) = "" Then
                     MkDir(wkt)
                 End If
 
-                ' The point-allocation header is written only before the first sheet of a run,
-                ' which is also the first line of the new file.
-                If f = 0 And ii = 1 Then
+                FileOpen(1, last_pnt_name1, OpenMode.Append)
+
+                ' The point-allocation header is written only while the run's new file is still
+                ' empty, so it heads the file even when the first sheets could not be read.
+                If LOF(1) = 0 Then
                     Print(1, " ,配点→,")
                     For h = 1 To groupe_count
                         Print(1, Str(groupe(h, 3)) + ",")
@@ -1053,7 +1058,7 @@ Partial Friend Class Form1
 
 
                 If groupe_cng = True Then
-                    If kk < groupe_count + 3 Then
+                    If kk < groupe_count + 5 Then
                         Form5.DataGridView1.ColumnCount = groupe_count + 5
                         Form5.DataGridView2.ColumnCount = groupe_count + 5
                     End If
@@ -1089,8 +1094,8 @@ Partial Friend Class Form1
                         End If
                         d_haiten(j + 1) = tmp_str1
                     Next
-                    d_haiten(groupe_count + 1) = ""
-                    d_haiten(groupe_count + 2) = ""
+                    d_haiten(groupe_count + 3) = ""
+                    d_haiten(groupe_count + 4) = ""
 
                     Form5.DataGridView1.Rows.Add(d_haiten)
                     Form5.DataGridView2.Rows.Add(d_haiten)
@@ -1180,6 +1185,7 @@ Partial Friend Class Form1
         font_s.Dispose()
         font_ss.Dispose()
 
+        If g_img IsNot Nothing Then g_img.Dispose()
         g_img = Graphics.FromImage(bmp)
         g_img.Dispose()
 

@@ -843,7 +843,7 @@ skip1:
         Me.Enabled = True
         p.Dispose() 'Processオブジェクトを破棄する
 
-        SetWindowPos(Me.Handle.ToInt32(), -1, 0, 0, 0, 0, &H1)
+        SetWindowPos(Me.Handle.ToInt32(), -1, 0, 0, 0, 0, &H3)
 
 
         Dim filename As String

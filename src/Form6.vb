@@ -261,6 +261,8 @@ Public Class Form6
                 l_groupe_comp(ad_count, 1) = l_groupe(iti, 1)
                 l_groupe_comp(ad_count, 2) = l_groupe(iti, 2)
                 l_groupe_comp(ad_count, 3) = l_groupe(iti, 3)
+            Else
+                shift_jouken(ad_count + 1, -1)
             End If
         Next
         l_groupe_count = ad_count
@@ -1014,7 +1016,7 @@ Public Class Form6
 
         pctSource00.Image = Form1.pctSource.Image
         pctSource00.BackColor = Color.White
-        If flg = True Then bmp.Dispose()
+        If bmp IsNot Nothing Then bmp.Dispose()
 
         bmp = New Bitmap(pctSource00.Image)
         ' While flg is True the Paint handler returns at once.
@@ -1329,6 +1331,10 @@ Public Class Form6
 
         flg = False
         gra2.Dispose()
+        gra1.Dispose()
+        gra0.Dispose()
+        grap.Dispose()
+        moji_font.Dispose()
 
     End Sub
     Private Sub pctSource00_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pctSource00.MouseUp
@@ -1371,8 +1377,8 @@ Public Class Form6
 
         If Label4.Visible = True Then
             ' The dependent group must come after the base range. Clicking on or before its last
-            ' group drops the pending condition.
-            If pre_jouken_handle_2 >= groupe_handle1 Then
+            ' group drops the pending condition, and so does a 21st condition.
+            If pre_jouken_handle_2 >= groupe_handle1 Or l_jouken_kosu >= 20 Then
 
                 Label4.Hide()
                 ' 9999 marks that no condition range is pending.
@@ -1476,6 +1482,12 @@ Public Class Form6
 
             ' 二つ目の解答欄番号を確保
             groupe_handle2 = get_g_no(start_cell)
+            ' A drag upward ends on an earlier group, which then starts the range.
+            If groupe_handle2 > 0 And groupe_handle2 < groupe_handle1 Then
+                n = groupe_handle1
+                groupe_handle1 = groupe_handle2
+                groupe_handle2 = n
+            End If
 
             ' Rows starting with "d" were excluded from scoring. Yes copies the row back from
             ' ListBox2, and GoTo 52 rechecks the same row. No cancels the selection.
@@ -1594,7 +1606,7 @@ Public Class Form6
 
                     Label4.Top = e.Y
                     Label4.Left = e.X
-                    Label4.Text = Label4.Text & "    " & groupe_handle1 & "    " & groupe_handle2
+                    Label4.Text = "条件を適用する解答欄をクリックしてください    " & groupe_handle1 & "    " & groupe_handle2
                     pre_jouken_handle_1 = groupe_handle1
                     pre_jouken_handle_2 = groupe_handle2
                     Label4.Show()
@@ -1711,6 +1723,7 @@ Public Class Form6
                     ' replaces the groupe_handle2 - groupe_handle1 + 1 old groups. Groups 3 to 5
                     ' covering answers 10 to 18 give count + 8 - 2, six more groups.
                     l_groupe_count = l_groupe_count + l_groupe(groupe_handle2, 2) - l_groupe(groupe_handle1, 1) - groupe_handle2 + groupe_handle1
+                    shift_jouken(groupe_handle2, l_groupe(groupe_handle2, 2) - l_groupe(groupe_handle1, 1) - groupe_handle2 + groupe_handle1)
                     ' データーを正規化
 
                     For iti = 1 To 333
@@ -1772,6 +1785,7 @@ Public Class Form6
                         l_groupe(iti, 2) = 0
                         l_groupe(iti, 3) = 0
                     Next iti
+                    shift_jouken(groupe_handle2, -tt2)
 
                     l_groupe_count = tt1
                     '  グループを再描画
@@ -1827,6 +1841,20 @@ Public Class Form6
         Next
         Label6.Text = n
 
+    End Sub
+    ''' <summary>
+    ''' Moves the condition tables' group numbers above after by n, as the groups above after
+    ''' move when groups are merged, split or dropped.
+    ''' </summary>
+    Private Sub shift_jouken(ByVal after As Integer, ByVal n As Integer)
+        Dim iti As Integer
+        Dim j As Integer
+        For iti = 1 To l_jouken_kosu
+            If l_jouken_tuki_mondai_groupe(iti) > after Then l_jouken_tuki_mondai_groupe(iti) += n
+            For j = 1 To 2
+                If l_jouken_mondai_groupe(iti, j) > after Then l_jouken_mondai_groupe(iti, j) += n
+            Next
+        Next
     End Sub
     Private Sub pctSource00_Paint(sender As Object, e As PaintEventArgs) Handles pctSource00.Paint
 
@@ -1899,7 +1927,7 @@ Public Class Form6
         gr1.Width = 3
         moji2_br1.Width = 6
         ' Skipped while disp_groupe rebuilds the bitmap.
-        If flg = True Then Exit Sub
+        If flg = True Then GoTo L1
         ' 最初に白紙にされていれば移動部分は白紙に、
         ' 配点と重ると問題。
         ' 最初の重みが黄色だと、新しい重みはスルーしてpaint_flg_99は立ちっぱなし
@@ -1978,7 +2006,7 @@ Public Class Form6
                 j = l_groupe(groupe01, 1)
                 k = l_groupe(groupe02, 2)
                 If j > k Then
-                    Exit Sub
+                    GoTo L1
                 End If
 
                 ss1 = w_global_mondai_kaki + w_global_mondai_kaki * Int((j - 1) / w_global_mondai_kaki)
@@ -1986,7 +2014,7 @@ Public Class Form6
 
                 ' The frame is drawn only when the end lies in the block right after the start's
                 ' block.
-                If ss1 <> ss2 Then Exit Sub
+                If ss1 <> ss2 Then GoTo L1
 
 
                 haiten_place1 = get_g_rect(groupe01)
@@ -2012,7 +2040,7 @@ Public Class Form6
 
                     If InStr(1, tmp, tmp1, CompareMethod.Text) > 0 Then Exit For
                 Next
-                If n > k Then Exit Sub
+                If n > k Then GoTo L1
                 haiten_place1 = get_g_rect(groupe02)
 
                 ' 枠の開始座標とその長さ
@@ -2031,6 +2059,10 @@ Public Class Form6
             Case Else
         End Select
         Me.Cursor = Cursors.Default
+L1:
+        moji1.Dispose()
+        moji2_br1.Dispose()
+        gr1.Dispose()
     End Sub
 
     Private Sub set_window()

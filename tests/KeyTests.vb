@@ -51,4 +51,29 @@ Public Class KeyTests
         Ui.Run(Sub() Assert.Equal(KeyRows, F.ListBox1.Items.Cast(Of String)().ToArray()))
         CloseForm6()
     End Sub
+
+    <Fact>
+    Public Sub White_level_is_taken_from_the_brightest_samples_past_a_dark_title()
+        Dim bmp = Sheets.Draw(KeyTests.KeyRows, "12345")
+        Using g = Graphics.FromImage(bmp)
+            g.FillRectangle(Brushes.Black, 0, 10, 390, 20)
+        End Using
+        ReadKey(Sheets.Save(bmp, Path.Combine(Ui.NewFolder("title"), "title.png")))
+        Ui.Run(Sub() Assert.Equal("255", F.Label39.Text))
+        CloseForm6()
+    End Sub
+
+    <Fact>
+    Public Sub Image_too_small_for_a_sheet_is_refused_with_a_message()
+        Dim file = Sheets.Save(New Bitmap(100, 100), Path.Combine(Ui.NewFolder("small"), "small.png"))
+        Prepare()
+        Ui.Run(Sub() F.CheckBox4.Checked = True)
+        Ui.Messages.Clear()
+        Ui.ExpectFiles(file)
+        Ui.Run(Sub()
+                   Ui.Calls("LinkLabel1_LinkClicked", F.LinkLabel1, Nothing)
+                   Assert.True(F.Enabled)
+               End Sub)
+        Assert.Contains(Ui.Messages, Function(m) m.StartsWith("用紙の情報が正しく得られません。"))
+    End Sub
 End Class

@@ -18,18 +18,35 @@ Public Class PointsTests
         Ui.CallOn(f6, "pctSource00_MouseUp", f6.pctSource00, New MouseEventArgs(MouseButtons.Left, 1, b.X, b.Y, 0))
     End Sub
 
-    ''' <summary>
-    ''' Reads the key, then in Form6: one point on every marked row, 3 points on row 1, rows 2 and
-    ''' 3 as an OR pair of 2 points each, row 4 as the base of a condition for row 5; then 確定.
-    ''' </summary>
-    Friend Shared Sub Allocate()
-        Dim folder = Ui.NewFolder("points")
-        Dim f6 = KeyTests.ReadKey(Sheets.Save(Sheets.Draw(KeyTests.KeyRows, "12345"), Path.Combine(folder, "key.png")))
+    ''' <summary>Reads the key and, in the Form6 it leaves open, gives every marked row one point.</summary>
+    Private Shared Function OnePointEach(name As String) As Form6
+        Dim f6 = KeyTests.ReadKey(Sheets.Save(Sheets.Draw(KeyTests.KeyRows, "12345"), Path.Combine(Ui.NewFolder(name), "key.png")))
         Ui.WaitFor(Function() Not F.Enabled)
         Ui.Run(Sub()
                    f6.TextBox1.Text = "1"
                    f6.Button4.PerformClick()
                End Sub)
+        Return f6
+    End Function
+
+    ''' <summary>Makes row base the base of a condition for row dependent.</summary>
+    Private Shared Sub Condition(f6 As Form6, base As Integer, dependent As Integer)
+        Ui.Expect(Of Dialog1)(Sub(d)
+                                  d.RadioButton8.Checked = True
+                                  d.OK_Button.PerformClick()
+                              End Sub)
+        Ui.Run(Sub()
+                   Drag(f6, base, base)
+                   Drag(f6, dependent, dependent)
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Reads the key, then in Form6: one point on every marked row, 3 points on row 1, rows 2 and
+    ''' 3 as an OR pair of 2 points each, row 4 as the base of a condition for row 5; then 確定.
+    ''' </summary>
+    Friend Shared Sub Allocate()
+        Dim f6 = OnePointEach("points")
         Ui.Expect(Of Dialog1)(Sub(d)
                                   d.RadioButton1.Checked = True
                                   d.TextBox1.Text = "3"
@@ -43,13 +60,8 @@ Public Class PointsTests
                                   d.OK_Button.PerformClick()
                               End Sub)
         Ui.Run(Sub() Drag(f6, 2, 3))
-        Ui.Expect(Of Dialog1)(Sub(d)
-                                  d.RadioButton8.Checked = True
-                                  d.OK_Button.PerformClick()
-                              End Sub)
+        Condition(f6, 4, 5)
         Ui.Run(Sub()
-                   Drag(f6, 4, 4)
-                   Drag(f6, 5, 5)
                    Assert.Equal((3 + 4 + 37).ToString(), f6.Label6.Text)
                    f6.Button1.PerformClick()
                End Sub)
@@ -70,6 +82,24 @@ Public Class PointsTests
         Ui.Run(Sub()
                    AssertAllocated()
                    Assert.True(File.Exists(solveza.My.MyProject.Forms.Form3.Label1.Text & "\haiten_kijun.mrkn"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Upward_drag_merges_rows_and_a_condition_set_before_follows_its_groups()
+        Dim f6 = OnePointEach("upward")
+        Condition(f6, 4, 5)
+        Ui.Expect(Of Dialog1)(Sub(d)
+                                  d.RadioButton1.Checked = True
+                                  d.TextBox1.Text = "2"
+                                  d.OK_Button.PerformClick()
+                              End Sub)
+        Ui.Run(Sub()
+                   Drag(f6, 3, 2)
+                   f6.Button1.PerformClick()
+                   Assert.Equal(39, F.groupe_count)
+                   Assert.Equal({2S, 3S, 2S}, {F.groupe(2, 1), F.groupe(2, 2), F.groupe(2, 3)})
+                   Assert.Equal({4, 3, 3}, {F.jouken_tuki_mondai_groupe(1), F.jouken_mondai_groupe(1, 1), F.jouken_mondai_groupe(1, 2)})
                End Sub)
     End Sub
 End Class

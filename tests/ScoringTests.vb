@@ -59,4 +59,47 @@ Public Class ScoringTests
                    Assert.True(F.LinkLabel18.Enabled)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Points_changed_after_scoring_give_rows_with_file_name_and_score()
+        PointsTests.Allocate()
+        Dim right = Sheets.Save(Sheets.Draw(KeyTests.KeyRows, "12345"), Path.Combine(Ui.NewFolder("rescore"), "right.png"))
+        Score(right)
+        Dim f6 = Ui.Run(Function()
+                            Ui.Calls("LinkLabel13_LinkClicked", F.LinkLabel13, Nothing)
+                            Return solveza.My.MyProject.Forms.Form6
+                        End Function)
+        Ui.WaitFor(Function() Not F.Enabled)
+        Ui.Run(Sub()
+                   f6.TextBox1.Text = "1"
+                   f6.Button4.PerformClick()
+                   f6.Button1.PerformClick()
+               End Sub)
+        Score(right)
+        Ui.Run(Sub()
+                   Dim last = solveza.My.MyProject.Forms.Form5.DataGridView1.Rows.Cast(Of DataGridViewRow)().Last(Function(r) Not r.IsNewRow)
+                   Assert.Equal("__right.jpg", CStr(last.Cells(43).Value))
+                   Assert.Equal(40, CInt(last.Cells(44).Value))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Storage_folder_set_after_the_key_is_made_and_its_results_file_headed_when_the_first_sheet_fails()
+        PointsTests.Allocate()
+        Dim folder = Ui.NewFolder("late")
+        Dim blank = Sheets.Save(New Bitmap(1600, 1100), Path.Combine(folder, "blank.png"))
+        Dim right = Sheets.Save(Sheets.Draw(KeyTests.KeyRows, "12345"), Path.Combine(folder, "right.png"))
+        Dim root = Ui.NewFolder("storage")
+        Ui.Run(Sub()
+                   Dim form3 = solveza.My.MyProject.Forms.Form3
+                   form3.Show()
+                   form3.TextBox2.Text = root
+                   form3.OK_Button.PerformClick()
+               End Sub)
+        Dim lines = Score(blank, right)
+        Assert.Equal(2, lines.Length)
+        Assert.StartsWith(" ,配点→,", lines(0))
+        Assert.Equal("12345", lines(1).Split(","c)(1))
+        Ui.Run(Sub() Assert.Contains("blank.png", File.ReadAllText(solveza.My.MyProject.Forms.Form3.Label1.Text & "\err_log.csv", Text.Encoding.Default)))
+    End Sub
 End Class
