@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Drawing.Imaging
 Imports System.Runtime.InteropServices
-Imports solveza.Form1
 
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form

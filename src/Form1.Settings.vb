@@ -31,12 +31,12 @@ Partial Friend Class Form1
         pctsource_size = 0
         ListBox1.Items.Clear()
         '表示色関係
-        color_h = Integer0         'color_h
-        color_s = Integer0         'color_s
-        color_v = Integer0         'color_v
-        col_r = Integer0         'col_r
-        col_g = Integer0         'col_g
-        col_b = Integer0
+        color_h = 0         'color_h
+        color_s = 0         'color_s
+        color_v = 0         'color_v
+        col_r = 0         'col_r
+        col_g = 0         'col_g
+        col_b = 0
 
         '色選択フォームからの出力　SET=TRUE
         t_f_flg = True
@@ -90,10 +90,6 @@ Partial Friend Class Form1
 
 
         pctSource.Top = 0
-
-        Dim buf As String
-
-        buf = Space(Integer0)
 
         disp_seikai_set(False)
         read_end = False
@@ -252,23 +248,23 @@ Partial Friend Class Form1
         s = RTrim(LTrim(Str(n)))  '回答入力速度選択
         Print(1, s)
         Print(1, vbCrLf)            '改行
-        If Form3.CheckBox2.Checked = True Then s = "1" Else s = String0
+        If Form3.CheckBox2.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '空白保留処理
         Print(1, vbCrLf)            '改行
-        If RadioButton1.Checked = True Then s = "1" Else s = String0
+        If RadioButton1.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '問題作成速度選択 正答判定100
         Print(1, vbCrLf)            '改行
-        If RadioButton2.Checked = True Then s = "1" Else s = String0
+        If RadioButton2.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '問題作成速度選択 正答速度判定100
 
         Print(1, vbCrLf)            '改行
-        If RadioButton12.Checked = True Then s = "1" Else s = String0
+        If RadioButton12.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 'イメージファイル自動判定　色相差
         Print(1, vbCrLf)            '改行
-        If RadioButton17.Checked = True Then s = "1" Else s = String0
+        If RadioButton17.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 'Ｒ＋Ｇ＋Ｂ×2/4 又は、红+绿+蓝*2/4
         Print(1, vbCrLf)            '改行
-        If RadioButton16.Checked = True Then s = "1" Else s = String0
+        If RadioButton16.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                  '通常の色相比達
         Print(1, vbCrLf)            '改行
 
@@ -284,7 +280,7 @@ Partial Friend Class Form1
         Print(1, TextBox4.Text) '白セル幅
         Print(1, vbCrLf)            '改行
 
-        If CheckBox1.Checked = True Then s = "1" Else s = String0
+        If CheckBox1.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '用紙枚数
         Print(1, vbCrLf)            '改行
         Print(1, TextBox5.Text)     '用紙枚数　左又は、上　枚数
@@ -294,52 +290,52 @@ Partial Friend Class Form1
         Print(1, TextBox7.Text)     '用紙枚数　補正値
         Print(1, vbCrLf)            '改行
 
-        If RadioButton18.Checked = True Then s = "1" Else s = String0
+        If RadioButton18.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '角度補正モード
         Print(1, vbCrLf)            '改行
-        If RadioButton15.Checked = True Then s = "1" Else s = String0
+        If RadioButton15.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '色相差補正モード
         Print(1, vbCrLf)            '改行
 
-        If RadioButton6.Checked = True Then s = "1" Else s = String0
+        If RadioButton6.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '読み込むイメージファイル　大
         Print(1, vbCrLf)            '改行
-        If RadioButton5.Checked = True Then s = "1" Else s = String0
+        If RadioButton5.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '読み込むイメージファイル　小
         Print(1, vbCrLf)            '改行
-        If RadioButton13.Checked = True Then s = "1" Else s = String0
+        If RadioButton13.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '表罫線数確認モード　大
         Print(1, vbCrLf)            '改行
-        If RadioButton14.Checked = True Then s = "1" Else s = String0
+        If RadioButton14.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '表罫線数確認モード　小
         Print(1, vbCrLf)            '改行
 
 
-        If RadioButton19.Checked = True Then s = "1" Else s = String0
+        If RadioButton19.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '表罫線数確認の補正
         Print(1, vbCrLf)            '改行
 
-        If RadioButton9.Checked = True Then s = "1" Else s = String0
+        If RadioButton9.Checked = True Then s = "1" Else s = "0"
         Print(1, s)        '梯子線なし
         Print(1, vbCrLf)            '改行
 
-        If RadioButton8.Checked = True Then s = "1" Else s = String0
+        If RadioButton8.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '梯子線あり のあり
         Print(1, vbCrLf)            '改行
 
-        If RadioButton7.Checked = True Then s = "1" Else s = String0
+        If RadioButton7.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         '梯子線あり50%
         Print(1, vbCrLf)            '改行
 
         '問題作成速度のキーボード設定
-        If RadioButton23.Checked = True Then s = "1" Else s = String0
+        If RadioButton23.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '問題作成速度　SPEED
         Print(1, vbCrLf)            '改行
-        If RadioButton21.Checked = True Then s = "1" Else s = String0
+        If RadioButton21.Checked = True Then s = "1" Else s = "0"
         Print(1, s)                 '問題作成速度　ACCURACY
         Print(1, vbCrLf)            '改行
 
-        If RadioButton11.Checked = True Then s = "1" Else s = String0
+        If RadioButton11.Checked = True Then s = "1" Else s = "0"
         Print(1, s)         'グリッド表示あり
         Print(1, vbCrLf)            '改行
 

@@ -1,16 +1,4 @@
 Option Explicit On
-Imports System.Security.Cryptography
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
-Imports System.Diagnostics
-Imports System.Math
-Imports System.Windows.Forms.CheckedListBox
-Imports System.Windows.Forms.ListBox
-Imports BetterFolderBrowserNS
-Imports System.Threading.Thread
-Imports BetterFolderBrowser
-Imports System.Net.Sockets
-
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -64,8 +52,6 @@ Partial Friend Class Form1
     Dim pctsource_size As Integer, start_form_width As Integer, start_form_height As Integer
     Dim color_h As Integer, color_s As Integer, color_v As Integer, col_r As Integer, col_g As Integer, col_b As Integer
     Dim def_white As Double
-    Const Integer0 As Integer = 0
-    Const String0 As String = "0"
     Const ColorComponentValue As Integer = 255
     Const col_balance_MAX_SU As Integer = 255
     ' What chk_gyou writes for an unmarked cell.
