@@ -620,12 +620,8 @@ ERR_:
 
     Private Sub all_clear()
         Dim i As Integer
-        Dim tmp_ary(500) As Integer
 
         '対象画像を解放
-        For i = 0 To Max_groupe_count
-            tmp_ary(i) = 0
-        Next
         ' Group counts are not changed here, only the group entries.
         For i = 1 To Max_groupe_count
             groupe(i, 1) = 0
@@ -649,15 +645,15 @@ ERR_:
     Private Sub cler_groupe()
         Dim i As Integer, j As Integer
         Dim k As Integer
-        Dim tmp_ary(500) As Integer
+        Dim tmp_ary(Max_groupe_count) As Integer
 
         For i = 0 To Max_groupe_count
             tmp_ary(i) = 0
         Next
 
         ' Each range groupe(i,1)..groupe(i,2) is expanded into single question numbers. For
-        ' example, groups 1–3 and 5–6 give 1,2,3,5,6. More than 500 numbers in total, or a
-        ' Max_groupe_count above 500, overruns tmp_ary.
+        ' example, groups 1–3 and 5–6 give 1,2,3,5,6. More than Max_groupe_count numbers in total
+        ' overrun tmp_ary.
         k = 0
         For i = 1 To groupe_count
             For j = groupe(i, 1) To groupe(i, 2)

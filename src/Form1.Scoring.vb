@@ -22,7 +22,7 @@ Partial Friend Class Form1
 
         Dim s_kekka(500) As String
         Dim d_haiten(500) As String
-        Dim false_flg(500) As Boolean
+        Dim false_flg(Max_groupe_count) As Boolean
 
         Dim moji As String
         Dim d_moji As String
@@ -243,11 +243,10 @@ Partial Friend Class Form1
         zip_f = 0
         test_last_file_name = ""
 
-        ' HWND_TOPMOST (−1) followed by HWND_NOTOPMOST (−2) raises the form without leaving it
-        ' pinned above other windows. 3 combines SWP_NOSIZE and SWP_NOMOVE, and 67 adds
-        ' SWP_SHOWWINDOW.
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
-        SetWindowPos(Me.Handle.ToInt32, -2, 0, 0, 0, 0, 67)
+        ' HWND_TOPMOST followed by HWND_NOTOPMOST raises the form without leaving it pinned above
+        ' other windows.
+        SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
+        SetWindowPos(Me.Handle.ToInt32, HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
 
         ReDim d_tuki_mondai(groupe_count)
 
@@ -1162,7 +1161,7 @@ Partial Friend Class Form1
 
         Button10.Hide()
         Label28.Visible = True
-        SetWindowPos(Me.Handle.ToInt32, -2, 0, 0, 0, 0, 67)
+        SetWindowPos(Me.Handle.ToInt32, HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         Cursor = System.Windows.Forms.Cursors.Default
 
         Label28.Visible = False

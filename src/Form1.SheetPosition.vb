@@ -805,7 +805,7 @@ skip1:
             File.Delete(out_folder & "\tmp" & Str(i).Trim & "\dest_files.txt")
         End If
 
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H43)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
 
         If file_syu = "pdf" Then
             Dim strOS As String = My.Computer.Info.OSFullName
@@ -834,7 +834,7 @@ skip1:
         ' Arguments start with a comma: input path, true or false, then the output folder, all in
         ' double quotes so that the helper gets them whole.
         p.StartInfo.Arguments = Chr(34) & "," & answer & "," & seikai_or_not_char & "," & out_folder & "\tmp" & Str(i).Trim & Chr(34)
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H43)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         p.Start()
         ' Blocks the form until the helper exits. The exit code is later replaced by the image
         ' count.
@@ -843,7 +843,7 @@ skip1:
         Me.Enabled = True
         p.Dispose() 'Processオブジェクトを破棄する
 
-        SetWindowPos(Me.Handle.ToInt32(), -1, 0, 0, 0, 0, &H3)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
 
 
         Dim filename As String
@@ -872,11 +872,11 @@ skip1:
             ret_vl = image_file_counter
 
             FileClose()
-            SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H43)
+            SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
             multiimage_to_img = ret_vl
         Else
             MsgBox("pdfを画像に変換できませんでした。001")
-            SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H43)
+            SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
             multiimage_to_img = 0
         End If
 

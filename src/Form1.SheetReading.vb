@@ -609,8 +609,7 @@ L0:
         Dialog3.Label1.Text = message
         LinkLabel13.Enabled = True
 
-        ' -2 is HWND_NOTOPMOST, and 67 combines SWP_NOSIZE, SWP_NOMOVE and SWP_SHOWWINDOW.
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, 67)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         bmp = pctSource.Image
 
         'キャプチャ読み取り中に描画された図形を消すために、フォームをいったん

@@ -20,11 +20,8 @@ Partial Friend Class Form1
     Dim aa(4) As Double
     Dim bb(4) As Double
     Public border_x(75, 2) As Integer
-    Dim b_or_w(500, 25) As Short
-    ''' <summary>
-    ''' The row bound of 500 matches b_or_w, so both arrays share the same index range.
-    ''' </summary>
-    Public groupe(500, 3) As Short
+    Dim b_or_w(Max_groupe_count, 25) As Short
+    Public groupe(Max_groupe_count, 3) As Short
     '【20200324】2500件から500件に変える
     Public seikai_blank_filenam As String = ""
     Dim org_f_9 As String = "JPEG(*.jpg)|*.jpg|ビットマップ(*.bmp)|*.bmp|PNG(*.png)|*.png|tif(*.tif*)|*.tif*|pdf(*.pdf)|*.pdf|zip(*.zip)|*.zip"

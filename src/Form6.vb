@@ -39,11 +39,11 @@ Public Class Form6
     Declare Function SetWindowPos Lib "user32" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
 
     ' ウインドウを常に最前面に持って来る処理
-    Private Const HWND_NOTOPMOST As Short = -2
-    Private Const HWND_TOPMOST As Short = -1
-    Private Const SWP_NOSIZE As Short = 1
-    Private Const SWP_NOMOVE As Short = 2
-    Private Const SWP_SHOWWINDOW As Short = 64
+    Friend Const HWND_NOTOPMOST As Short = -2
+    Friend Const HWND_TOPMOST As Short = -1
+    Friend Const SWP_NOSIZE As Short = 1
+    Friend Const SWP_NOMOVE As Short = 2
+    Friend Const SWP_SHOWWINDOW As Short = 64
 
     Dim groupe_handle1 As Integer '  グループは二つ選択するので、1,2とする
     Dim groupe_handle2 As Integer
@@ -70,7 +70,7 @@ Public Class Form6
     ''' Each row n holds the first answer, last answer and points of a group; rows 1 to
     ''' l_groupe_count are in use.
     ''' </summary>
-    Dim l_groupe(500, 3) As Integer
+    Dim l_groupe(Max_groupe_count, 3) As Integer
     Dim l_OK_count As Integer
     Dim l_OK_no(20) As Integer
 
@@ -241,8 +241,7 @@ Public Class Form6
         ad_count = 0
         msgbox_dat = MsgBox("配点を確定します。" + vbCrLf + "確定すると採点か箇所から消去した部分を復活させることは出来なくなります。", MsgBoxStyle.OkCancel)
         Dim l_groupe_comp(l_groupe_count, 3) As Integer
-        ' 2 is Cancel.
-        If msgbox_dat = 2 Then
+        If msgbox_dat = MsgBoxResult.Cancel Then
             Exit Sub
         End If
         ' Label14 "2" makes Form_ini return at once from now on.
@@ -1501,7 +1500,7 @@ Public Class Form6
 
                             st = Form1.ListBox1.Items(m - 1)
                             msgbox_dat = MsgBox(st + " ・・配点箇所から除外(消去)されています。" + vbCrLf + "設定を元に戻し、配点できるようにしますか?　戻すなら「はい」をクリックしてください。", MsgBoxStyle.YesNo)
-                            If msgbox_dat = 6 Then
+                            If msgbox_dat = MsgBoxResult.Yes Then
                                 Form1.ListBox1.Items(n - 1) = Form1.ListBox2.Items(n - 1)
                                 GoTo 52
                             Else
@@ -1517,7 +1516,7 @@ Public Class Form6
                     Else
                         st = Form1.ListBox1.Items(n - 1)
                         msgbox_dat = MsgBox(st + " 配点箇所から除外(消去)されています。" + vbCrLf + "設定を元に戻し、配点できるようにしますか?　戻すなら「はい」をクリックしてください。", MsgBoxStyle.YesNo)
-                        If msgbox_dat = 6 Then
+                        If msgbox_dat = MsgBoxResult.Yes Then
                             Form1.ListBox1.Items(n - 1) = Form1.ListBox2.Items(n - 1)
                             GoTo 52
                         Else
@@ -1578,12 +1577,11 @@ Public Class Form6
                     result = Dialog1.ShowDialog()
                 Else
                     Dialog1.TextBox1.Text = "1"
-                    result = 1
+                    result = DialogResult.OK
                 End If
 
-                ' 2 is DialogResult.Cancel. The selection is dropped, and c_flg makes the next
-                ' Paint clear its frame.
-                If result = 2 Then
+                ' On Cancel the selection is dropped, and c_flg makes the next Paint clear its frame.
+                If result = DialogResult.Cancel Then
                     groupe_handle2 = 0
                     paint_flg = 1
                     c_flg = "CCCCCC"
