@@ -181,21 +181,21 @@ Partial Friend Class Form1
         lI = (x - 1) * (x - 2) * (x - 3) * (x - 4) * (x - 5) * 3 / 40 + lI
     End Function
 
-    Private Sub disp_seikai_set(ByVal ___flg As Boolean)
+    Private Sub disp_seikai_set(ByVal seikai_sakusei As Boolean)
         '正解作成中か否かで、表示や表示位置を変更する
         Dim stt As Boolean
         ' True shows the answer-editing controls and hides the rest. False does the reverse.
-        Panel1.Visible = ___flg
-        PictureBox5.Visible = Not ___flg
-        PictureBox6.Visible = Not ___flg
-        pctSource.Visible = ___flg
-        ProgressBar1.Visible = ___flg
-        Label17.Visible = Not ___flg
-        Label15.Visible = Not ___flg
-        LinkLabel15.Visible = Not ___flg
-        GroupBox12.Visible = Not ___flg
-        GroupBox11.Visible = Not ___flg
-        LinkLabel16.Visible = Not ___flg
+        Panel1.Visible = seikai_sakusei
+        PictureBox5.Visible = Not seikai_sakusei
+        PictureBox6.Visible = Not seikai_sakusei
+        pctSource.Visible = seikai_sakusei
+        ProgressBar1.Visible = seikai_sakusei
+        Label17.Visible = Not seikai_sakusei
+        Label15.Visible = Not seikai_sakusei
+        LinkLabel15.Visible = Not seikai_sakusei
+        GroupBox12.Visible = Not seikai_sakusei
+        GroupBox11.Visible = Not seikai_sakusei
+        LinkLabel16.Visible = Not seikai_sakusei
     End Sub
 
 
@@ -601,7 +601,7 @@ ERR_:
 
             bmp = pctSource.Image
             index_to_bmp()
-            filesize()
+            shrink_image()
             PictureBox2.Image = pctSource.Image
             PictureBox2.Refresh()
         End If

@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub saiten_2(flg99 As Boolean)
+    Private Sub saiten_2(draw_flg As Boolean)
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
@@ -117,11 +117,11 @@ Partial Friend Class Form1
         sml = "123456789ABCDEFGHIJKLMNOPQRSTU"
 
         ' The mode radio buttons are restored from last_mode on both the cancel exit and the
-        ' normal exit. Without flg99, the sheet is graded in RadioButton5's mode, and ○/× marks
+        ' normal exit. Without draw_flg, the sheet is graded in RadioButton5's mode, and ○/× marks
         ' are drawn only when RadioButton6 is checked.
         last_mode = RadioButton5.Checked
 
-        If flg99 = False Then
+        If draw_flg = False Then
             RadioButton5.Checked = True
             RadioButton6.Checked = False
         End If
@@ -357,7 +357,7 @@ Partial Friend Class Form1
                 pctSource.Image = CreateImage(test_file_name)
                 bmp = pctSource.Image
                 index_to_bmp()
-                filesize()
+                shrink_image()
                 index_to_bmp()
 
                 ProgressBar1.Value = 0
@@ -864,7 +864,7 @@ Partial Friend Class Form1
                     End If
                     zz = PictureBox1.Width / bmp.Width
 
-                    If flg99 = True Then
+                    If draw_flg = True Then
 
                         ' The bar under the group starts 0.2 cell into the column left of the
                         ' block, on the row after the group's last row. It runs 90% of the way to
@@ -955,7 +955,7 @@ Partial Friend Class Form1
                 PrintLine(2, "")
                 FileClose(2)
 
-                If flg99 = True Then
+                If draw_flg = True Then
                     If ret = 9898 Then
                         g_img.DrawString("下端のノイズのために、正確に読み取れなかった可能性があります。", font_sk, Brushes.Red, corner_x(2), corner_y(2) + 10)
                         ret = 0

@@ -771,12 +771,12 @@ skip1:
         Dim p As New Process
         Dim i As Integer
         Dim ret_vl As Integer
-        Dim answer As String
+        Dim input_path As String
         Dim img_file_path As String     '作成された画像のパスを格納する
         Dim seikai_or_not_char As String
         Dim image_file_lists() As String
         Dim image_file_counter As Integer
-        Dim spare As String
+        Dim helper_path As String
 
         ret_vl = 0
 
@@ -785,7 +785,7 @@ skip1:
             seikai_or_not_char = "true"
         End If
 
-        spare = ""
+        helper_path = ""
 
         ' Uses the first tmpN folder that is absent (it is then created) or for which DeleteFolder
         ' returns True.
@@ -820,20 +820,20 @@ skip1:
             End If
 
             ' The helper is work001 for PDF, work003 for ZIP and work002 for anything else.
-            spare = Directory.GetCurrentDirectory() & "\work001.exe"
+            helper_path = Directory.GetCurrentDirectory() & "\work001.exe"
 
         ElseIf file_syu = "zip" Then
-            spare = Directory.GetCurrentDirectory() & "\work003.exe"
+            helper_path = Directory.GetCurrentDirectory() & "\work003.exe"
         Else
-            spare = Directory.GetCurrentDirectory() & "\work002.exe"
+            helper_path = Directory.GetCurrentDirectory() & "\work002.exe"
         End If
 
         multiimage_to_img = 0
-        answer = pdf_file_path.Trim
-        p.StartInfo.FileName = spare
+        input_path = pdf_file_path.Trim
+        p.StartInfo.FileName = helper_path
         ' Arguments start with a comma: input path, true or false, then the output folder, all in
         ' double quotes so that the helper gets them whole.
-        p.StartInfo.Arguments = Chr(34) & "," & answer & "," & seikai_or_not_char & "," & out_folder & "\tmp" & Str(i).Trim & Chr(34)
+        p.StartInfo.Arguments = Chr(34) & "," & input_path & "," & seikai_or_not_char & "," & out_folder & "\tmp" & Str(i).Trim & Chr(34)
         SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         p.Start()
         ' Blocks the form until the helper exits. The exit code is later replaced by the image

@@ -398,7 +398,7 @@ Partial Friend Class Form1
             'x0　から y0 から　3から18の間のピクセルから白を検出1つ目
             For i As Integer = 1 To 100
                 ' Takes 100 samples along a horizontal line near the top, shifted down by TextBox1
-                ' percent of the height. The loop at 364 takes another 100 along a vertical line
+                ' percent of the height. The next loop takes another 100 along a vertical line
                 ' near the left edge.
                 x = (i + 2) * bmp.Width / 108
                 y = Int(0.5 + bmp.Height * (0.008 + 0.01 * Val(TextBox1.Text)))
@@ -551,7 +551,8 @@ L0:
         w_title = Form3.Label1.Text & "\" & seikai_moji & "(読取り前の正解)" & w_title
         'バックアップ「前」を保存する
         w_title = Path.ChangeExtension(w_title, "jpg")
-        ' This copy is saved before any orange outlines are drawn. The copy at 536 includes them.
+        ' This copy is saved before any orange outlines are drawn. The (読取り済みの正解) copy
+        ' saved below includes them.
         SaveImage(pctSource.Image, w_title, Drawing.Imaging.ImageFormat.Jpeg)
         seikai_blank_filenam = w_title
 
@@ -848,7 +849,7 @@ L0:
             End If
             tate = PictureBox1.Height - tate - 22
             ' The brightness axis is mirrored, so darker values appear further right. This matches
-            ' the marker at 754, since TextBox6 is a darkness percentage.
+            ' the ↓ marker drawn above, since TextBox6 is a darkness percentage.
             tate_1 = col_balance_MAX_SU - hirasa
             g_.DrawLine(Pens.Black, tate_1 + 2, tate, tate_1 + 2, yoko_1)
 

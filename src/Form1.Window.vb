@@ -304,7 +304,7 @@ PR4:
     End Function
 	
 	
-    Private Function filesize() As Long
+    Private Function shrink_image() As Long
         '2000ピクセル以下への自動レート設定
         If RadioButton8.Checked = False Then
             Exit Function
@@ -313,7 +313,7 @@ PR4:
         Dim ch_pic As Long
         ch_pic = pctSource.Image.Width
         If ch_pic <= 2000 Then
-            filesize = ch_pic
+            shrink_image = ch_pic
             Exit Function
         End If
         Dim b01 As Bitmap
@@ -326,13 +326,13 @@ PR4:
         k = 2000 / ch_pic
         b01 = New Bitmap(2000, CInt(k * bf.Height), bf.PixelFormat)
         g = Graphics.FromImage(b01)
-        Dim neko As RectangleF
-        neko = New RectangleF(0, 0, CType(k * bf.Width, Single), CType(k * bf.Height, Single))
-        g.DrawImage(bf, neko)
+        Dim dst_rect As RectangleF
+        dst_rect = New RectangleF(0, 0, CType(k * bf.Width, Single), CType(k * bf.Height, Single))
+        g.DrawImage(bf, dst_rect)
         g.Dispose()
         pctSource.Image = b01
         bf.Dispose()
-        filesize = ch_pic
+        shrink_image = ch_pic
     End Function
 
     Public Shared Function CountChar(s As String, c As Char) As Integer

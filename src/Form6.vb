@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Drawing.Imaging
 Public Class Form6
-    Dim ccccc As Integer
+    Dim pen_halved As Integer
     Dim shft_count As Integer
 
     ' 拡大表示の倍率
@@ -293,7 +293,7 @@ Public Class Form6
         End If
 
         paint_flg = 0
-        ccccc = 0
+        pen_halved = 0
         shft_count = 0
         c_flg = ""
 
@@ -396,7 +396,7 @@ Public Class Form6
 
         sc_bar = 1
         pct_mnu = 0
-        ccccc = 0
+        pen_halved = 0
 
         Me.Cursor = Cursors.Default
         Form1.pctSource.Cursor = Cursors.Default
@@ -1041,9 +1041,9 @@ Public Class Form6
         ' Int(10.85 + 0.5) = 11.
         gra0.Width = Int(3.5 * bmp.Width / pctSource00.Width + 0.5)
 
-        ' Only the first drawing after Form_ini, which resets ccccc, halves the pen.
-        If ccccc = 0 Then
-            ccccc = 1
+        ' Only the first drawing after Form_ini, which resets pen_halved, halves the pen.
+        If pen_halved = 0 Then
+            pen_halved = 1
             gra0.Width = gra0.Width / 2
         End If
         tatemaisuu1 = Val(Form1.TextBox13.Text) - 3
