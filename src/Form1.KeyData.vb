@@ -92,7 +92,6 @@ Partial Friend Class Form1
         Dim ret As String
 
         Dim sw As Integer = 0
-        Dim x As Integer
         Dim total As Integer
         Dim s As String
 
@@ -183,7 +182,6 @@ Partial Friend Class Form1
 
     Private Sub disp_seikai_set(ByVal seikai_sakusei As Boolean)
         '正解作成中か否かで、表示や表示位置を変更する
-        Dim stt As Boolean
         ' True shows the answer-editing controls and hides the rest. False does the reverse.
         Panel1.Visible = seikai_sakusei
         PictureBox5.Visible = Not seikai_sakusei
@@ -206,7 +204,7 @@ Partial Friend Class Form1
     ''' </summary>
     Private Sub set_seikai_id()
         '正解表示画面より、番号配置を採取する
-        Dim i As Integer, j As Integer, k As Integer, t2_x As Integer, t_x As Integer
+        Dim j As Integer, t2_x As Integer, t_x As Integer
         Dim tmpx As Integer, tmpR As Integer, tmpL As Integer
         Dim tmpS As String
         Dim sum_id As Integer
@@ -545,7 +543,6 @@ ERR_:
     Private Sub load_seikai()
 
         Dim kind0 As String, sn As Integer
-        Dim cnt As Integer
 
         dlgOpen.Filter = org_f_9
         dlgOpen.FileName = org_f_10

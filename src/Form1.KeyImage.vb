@@ -502,8 +502,7 @@ L4:
         pctSource.Enabled = True
     End Sub
     Private Sub get_zahyou(ByVal cell_x As Integer, ByVal cell_y As Integer)
-        Dim chk As Single, zu As Integer, x As Double, y As Double, t As Double, r As Double, g As Double, b As Double, wk As Integer, ww As Double
-        Dim zu_nn As Double, hh As Double, hhh As Integer, i As Integer, j As Integer
+        Dim x As Double, y As Double, r As Double, g As Double, b As Double, wk As Integer, ww As Double
         ' ww is held within 1 to 33. For example, a TextBox7 value of 30 gives 11.
         ww = Val(TextBox7.Text / 3) + 1
         If ww < 1 Then ww = 1 : TextBox7.Text = 1

@@ -18,16 +18,12 @@ Partial Class Form1
 
     Private Function get_corner() As Integer
 
-        Dim i As Integer, j As Integer, k As Integer, l As Integer
+        Dim k As Integer
 
-        Dim ttx As Double
-        Dim tty As Double
         Dim get_angle_flg As Boolean
 
         Dim max_x As Integer
         Dim min_x As Integer
-        Dim max_y As Integer
-        Dim min_y As Integer
 
         get_angle_flg = False
 
@@ -772,9 +768,7 @@ skip1:
         Dim i As Integer
         Dim ret_vl As Integer
         Dim input_path As String
-        Dim img_file_path As String     '作成された画像のパスを格納する
         Dim seikai_or_not_char As String
-        Dim image_file_lists() As String
         Dim image_file_counter As Integer
         Dim helper_path As String
 

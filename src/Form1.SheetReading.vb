@@ -12,7 +12,7 @@ Partial Friend Class Form1
     ''' </summary>
     Private Sub kaiki_line(ByVal place As Integer)
         'Y軸方向の歪みの補正を行います。
-        Dim x#, y#, xy#, xx#, yy#, a#, b#, c#, d#, e#, x_1#, y_1#
+        Dim x#, y#, xy#, xx#, yy#, a#, b#, x_1#
         Dim i As Integer, ii As Integer, j As Integer, jj As Integer
         Dim g As System.Drawing.Graphics = pctSource.CreateGraphics
         x = 0 : y = 0 : xy = 0 : xx = 0 : yy = 0
@@ -751,12 +751,8 @@ L0:
         Dim llx As Integer
         Dim iy As Integer
         Dim ret_u As String
-        Dim Kazu As Integer    '現在のマーク数
-        Dim koumoku_x1 As Integer
-        Dim koumoku_y1 As Integer
         Dim koumoku_x2 As Integer
         Dim koumoku_y2 As Integer
-        Dim laksa_x As Integer
         Dim laksa_y As Integer
         ret_u = ""
 
@@ -817,7 +813,7 @@ L0:
 
         Dim hirasa As Integer
         Dim tate As Integer, tate_1 As Integer
-        Dim yoko As Integer, yoko_1 As Integer
+        Dim yoko_1 As Integer
 
         Dim seikai_lbl_text As String = "↓"
         Dim black_lbl_text As String = "｢黒｣判定境界"

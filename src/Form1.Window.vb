@@ -5,7 +5,6 @@ Partial Friend Class Form1
 
 	Private Sub Form1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 		Dim yy, xx As Integer
-		Dim return_flg As Boolean
         yy = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
         xx = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
         Panel1.Top = ProgressBar1.Top + (ProgressBar1.Height * 1.2)

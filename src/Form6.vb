@@ -134,7 +134,6 @@ Public Class Form6
         Dim msgbox_dat As Integer
         Dim stx As String
         Dim mm As Integer
-        Dim l_k_b As Integer
 
         Form1.Enabled = True
         stx = "答案（" + Str(Form1.kekka_su) + "枚)の採点が終わっています。"
@@ -230,9 +229,7 @@ Public Class Form6
         '  配点番号の情報を配布する。
         Dim iti As Integer
         Dim ad_count As Integer
-        Dim j As Integer
         Dim msgbox_dat As Integer
-        Dim sum As Integer
 
 
 
@@ -279,13 +276,7 @@ Public Class Form6
         ' 表示データの卸し
         Dim iti As Integer
         Dim j As Integer
-        Dim st As String
-        Dim n As Integer
-        Dim count As Integer
-        Dim err_flg As Boolean
 
-        Dim flg_re_bunkatu As Boolean
-        Dim flg_mouse As String
 
 
         If Label14.Text = "2" Then
@@ -446,7 +437,6 @@ Public Class Form6
 
         Dim bit_x As Integer
         Dim bit_y As Integer
-        Dim suu As Double
 
         ' マウスの座標を取得
         Dim u_gaiseki As Double
@@ -499,7 +489,6 @@ Public Class Form6
         Dim iti As Integer
         Dim kai_no As Integer
 
-        Dim j As Integer
         ' 0 when the cell is not an answer or no group covers it.
         kai_no = get_kaitouran_no(cp)
 
@@ -566,8 +555,6 @@ Public Class Form6
         '  グループ番号からグループ解答欄の矩形とそのビットマップ座標を求める
         Dim kai_mei_bottom As Integer
         Dim kai_mei_top As Integer
-        Dim iti As Integer
-        Dim k As Integer
         Dim bb As Bit_zahyou
         Dim bb_r As Bit_zahyou
 
@@ -600,7 +587,6 @@ Public Class Form6
         Dim jjj As Integer
         Dim tate_maisuu As Integer
         Dim iti As Integer
-        Dim j As Integer
 
         ' 縦の問題数を求める
         tate_maisuu = Val(Form1.TextBox8.Text)
@@ -633,13 +619,9 @@ Public Class Form6
         Dim st As String
 
         Dim iti As Integer
-        Dim j As Integer
-        Dim st_cell As cell_poit
         Dim k As Integer
         Dim m As Integer
         Dim n As Integer
-        Dim g_no1 As Integer
-        Dim g_no2 As Integer
 
         ' A press outside the answer area clears the selection and its highlight.
         If yohaku_nai(e.X, e.Y, "down") = False Then
@@ -812,7 +794,6 @@ Public Class Form6
 
         Dim xx As Double
         Dim xy As Double
-        Dim x As Integer
         Dim y As Double
 
         ' 拡大率を計算
@@ -903,8 +884,6 @@ Public Class Form6
 
             ' マウスが左だったら計算続行
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                Dim n As Integer
-                Dim m As Integer
                 ' マウスダウンダウンから続けて押されている場合
                 ' 座標を確保
 
@@ -955,8 +934,7 @@ Public Class Form6
         Dim y0 As Single
         Dim dx As Single
         Dim dy As Single
-        Dim fon_size As Integer
-        Dim dx1, dx2, dy1 As Single
+        Dim dx1, dy1 As Single
 
 
         Dim iti As Integer
@@ -966,7 +944,6 @@ Public Class Form6
         Dim in_x1 As Integer
         Dim in_x2 As Integer
         Dim g_end As Integer
-        Dim n As Integer
         Dim h As Integer
         Dim x00 As Integer
         Dim y00 As Integer
@@ -985,7 +962,6 @@ Public Class Form6
 
         Dim kx As Double
         Dim ky As Double
-        Dim moji_w As Integer
         Dim moji_h As Integer
         Dim tate_maisuu As Integer
         Dim ss As Integer
@@ -993,7 +969,6 @@ Public Class Form6
         Dim tatemaisuu1 As Integer
 
         Dim tt1 As Integer
-        Dim tt2 As Integer
 
 
         Dim haiten_place2 As Groupe_rect
@@ -1343,12 +1318,8 @@ Public Class Form6
         Dim msgbox_dat As Integer
 
 
-        Dim groupe_count1 As Integer
-        Dim groupe_count2 As Integer
-        Dim li As Integer
         Dim st As String
         Dim result As System.Windows.Forms.DialogResult
-        Dim br As System.Drawing.Pen
         Dim iti As Integer
         Dim j As Integer
         Dim h As Integer
@@ -1356,18 +1327,12 @@ Public Class Form6
         Dim n2 As Integer
         Dim n As Integer
         Dim m As Integer
-        Dim n3 As Integer
         Dim k As Integer
         Dim p As Integer
-        Dim g_no_handle As Integer
-        Dim no_groupe1 As cell_poit
 
         Dim tt1 As Integer
         Dim tt2 As Integer
 
-        Dim tate_maisuu As Integer
-        Dim haiten_no As Integer
-        Dim anser_no As Integer
         Dim flg_status As Integer
 
 
@@ -1570,7 +1535,6 @@ Public Class Form6
                 End If
 
                 Me.pctSource00.Refresh()
-                Dim result_k As Integer
 
                 ' When shft_count is 1 the dialog is skipped and one point is used.
                 If shft_count <> 1 Then
@@ -1871,41 +1835,23 @@ Public Class Form6
         End If
         Dim gr As Graphics
         Dim gr1 As Pen
-        Dim font_size As Integer
-        Dim font_size1 As Integer
         Dim moji1 As Font
-        Dim moji2 As Font
-        Dim g_start As Integer
-        Dim g_owari As Integer
 
-        Dim groupe_count1 As Integer
-        Dim groupe_count2 As Integer
         '  一点化作業でクリックされた二つのグループの解答欄
 
-        Dim go_for As Integer
 
-        Dim x_cell As Integer
-        Dim y_rect As Integer
         Dim x0 As Single
         Dim x1 As Single
 
-        Dim y0 As Single
-        Dim y1 As Single
         Dim x2 As Single
         Dim y2 As Single
         Dim tmp As String
         Dim tmp1 As String
         Dim haiten_place1 As Groupe_rect
         Dim haiten_place2 As Groupe_rect
-        Dim cell_y As Integer
-        Dim y00 As Integer
-        Dim x00 As Integer
 
-        Dim n1 As Integer
-        Dim n2 As Integer
 
         Dim n As Integer
-        Dim h As Integer
         Dim j As Integer
         Dim k As Integer
         Dim tate_maisuu As Integer
@@ -1915,7 +1861,6 @@ Public Class Form6
         Dim ss2 As Integer
         Dim w_global_mondai_kaki As Integer
 
-        Dim ofset_execpt_over As Boolean
 
         moji1 = New System.Drawing.Font("ＭＳ ゴシック", 16, FontStyle.Bold)
         Dim moji2_br1 = New System.Drawing.Pen(Color.FromArgb(255, 255, 100, 100))
@@ -1944,10 +1889,7 @@ Public Class Form6
         End If
 
         Dim ph As Double
-        Dim pw As Single
-        Dim lw As Single
         Dim lh As Double
-        Dim x01 As Single
         Dim y01 As Single
         Dim y02 As Single
 
@@ -2140,12 +2082,10 @@ L1:
 
         ' 採点情報をデフォルトに戻す
 
-        Dim count As Integer
         Dim iti As Integer
         Dim j As Integer
         Dim next_count As Integer
         Dim flg_1(Max_groupe_count) As Integer
-        Dim kaiten_count As Integer
 
         For iti = 1 To Max_groupe_count
             flg_1(iti) = 0
@@ -2183,7 +2123,6 @@ L1:
         '  全体的に同じ点数にする場合の処理
 
         Dim st As String
-        Dim h As Integer
         Dim j As Integer
         Dim tensuu As Integer
         Dim iti As Integer
