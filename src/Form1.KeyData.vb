@@ -262,10 +262,7 @@ Partial Friend Class Form1
         Dim y1 As Integer
         Dim x As Integer
         Dim y As Integer
-        Dim i As Integer, j As Integer, k As Integer, m As Integer
-        Dim tmp_zip5 As Integer
-        Dim tmp_g_count As Integer
-        Dim w_buf As String
+        Dim i As Integer, j As Integer
 
         Dim w_func As String, w_init As String
         Dim ext_now As String

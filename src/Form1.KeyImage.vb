@@ -26,9 +26,6 @@ Partial Friend Class Form1
         Dim xi As Integer, yi As Integer, hn As Integer, tn As Integer, kx As Integer, ky As Integer, n As Integer
         Dim cell_wdth As Double, cell_hght As Double
         Dim ut As String
-        Dim f12 As New System.Drawing.Font("ＭＳ ゴシック", 8)
-        Dim path() As String = {"\mksheet00.jpg", "\mksheet01.jpg", "\mksheet02.jpg", "\mksheet03.jpg"}
-        Dim index_of_path As Integer = ComboBox2.SelectedIndex
         If border_count < 1 Then Exit Sub
 
         pctSource.Refresh()
@@ -124,11 +121,8 @@ Partial Friend Class Form1
         Dim xi As Integer, yi As Integer, hn As Integer, tn As Integer, kx As Integer, ky As Integer, n As Integer
         Dim cell_wdth As Double, cell_hght As Double
         Dim ut As String
-        Dim f12 As New System.Drawing.Font("ＭＳ ゴシック", 8)
-        Dim path() As String = {"\mksheet00.jpg", "\mksheet01.jpg", "\mksheet02.jpg", "\mksheet03.jpg"}
         Dim ix As Integer = 1
         Dim ss As String
-        Dim index_of_kanzi As Integer = ComboBox2.SelectedIndex
         If border_count < 1 Then Exit Sub
 
         Call disp_seikai_set(False)
@@ -502,18 +496,15 @@ L4:
         pctSource.Enabled = True
     End Sub
     Private Sub get_zahyou(ByVal cell_x As Integer, ByVal cell_y As Integer)
-        Dim x As Double, y As Double, r As Double, g As Double, b As Double, wk As Integer, ww As Double
+        Dim x As Double, y As Double, wk As Integer, ww As Double
         ' ww is held within 1 to 33. For example, a TextBox7 value of 30 gives 11.
         ww = Val(TextBox7.Text / 3) + 1
         If ww < 1 Then ww = 1 : TextBox7.Text = 1
         If ww > 33 Then ww = 33 : TextBox7.Text = 100
-        g = 0.75
-        b = 1 - g
 
         ' Before an angle is measured there is no grid, so the coordinates are reported as zero.
         If get_angle_flg = False Then x_zahyou = 0 : y_zahyou = 0 : Return
 
-        r = cell_x
 
         ' Quadrants: 1 is left and upper, 2 is left and lower, 3 is right and lower, 4 is right
         ' and upper. Each cell is placed from its nearest corner using that corner's step values,
@@ -525,7 +516,6 @@ L4:
         Else
             If cell_y < hyou_tate_su / 2 Then wk = 4 Else wk = 3
         End If
-        g = wk
         Select Case wk
 
             Case 1
@@ -558,7 +548,7 @@ L4:
         ' Any error, such as a point outside the bitmap, ends with the default False, so such
         ' points read as unmarked.
         On Error GoTo L1
-        Dim i As Integer, z As Integer, clr As Color, ccc As Integer
+        Dim i As Integer, clr As Color
         chk_cell_point = False
         clr = bmp.GetPixel(x, y)
 
@@ -568,7 +558,6 @@ L4:
             pctSource.Visible = True
 
 
-            ccc = Int(clr.R) + Int(clr.G) + Int(clr.B)
 
 
         End If
@@ -592,16 +581,12 @@ L1:
         If RadioButton10.Checked Then Exit Sub
 
         Dim a As Double, b As Double
-        Dim haba As Double, takasa As Integer, x As Double, y As Double, r As Double, g As Double, margin As Double, wk As Integer
-        Dim rect_left As Integer, rect_top As Integer, rect_width As Integer, rect_height As Integer
-        Dim cell_wdth As Double, cell_hght As Double, i As Integer, j As Integer, zu As Integer, asa As Integer
-        Dim jj As Integer, xx As Integer, yy As Integer
+        Dim takasa As Integer, x As Double, g As Double, margin As Double, wk As Integer
+        Dim rect_left As Integer, rect_top As Integer
         Dim penMyPen As New Pen(Color.Green)
         Dim g2 As Graphics
         g2 = Graphics.FromImage(bmp)
-        cell_wdth = bmp.Width / PictureBox1.Width
 
-        zu = 1
         ' The frame covers 90% of the cell step, offset by the 10% margin and by 12% of its width
         ' to the right.
         g = 0.9
@@ -609,7 +594,6 @@ L1:
         margin = 1 - g
 
         If get_angle_flg = False Then GoTo L1
-        i = cell_x
 
         wk = 1
         If cell_x < hyou_yoko_su / 2 Then
@@ -618,7 +602,6 @@ L1:
         Else
             If cell_y < hyou_tate_su / 2 Then wk = 4 Else wk = 3
         End If
-        j = wk
         Select Case wk
 
             Case 1

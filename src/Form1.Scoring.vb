@@ -44,7 +44,6 @@ Partial Friend Class Form1
         Dim tmp_str3 As String
         Dim tmp_str4 As String
         Dim ret As Integer
-        Dim na_flg As Boolean
         Dim ii As Integer
         Dim org_group_kosu As Integer
 
@@ -67,7 +66,6 @@ Partial Friend Class Form1
         Dim bikou As String
         Dim tyu_str As String
 
-        Dim sejou As Integer
         Dim qq As Integer
         Dim sml As String
         Dim wbn As String
@@ -82,7 +80,6 @@ Partial Friend Class Form1
         Dim test_last_file_name As String
         Dim all_file_name As String
         Dim gazou_maisuu As Integer
-        Dim zip_f As Integer
         Dim d_tuki_mondai() As Integer
 
         Dim jk As Double
@@ -93,15 +90,12 @@ Partial Friend Class Form1
         Dim jjy As Integer
         Dim ckx As Single
         Dim cky As Single
-        Dim x1_zahyou As Integer
         Dim x2_zahyou As Integer
         Dim x3_zahyou As Integer
         Dim bmj As Integer
-        Dim zz As Double
 
         ' Grid rows less one are counted as sheets already graded, for the trial limit.
         all_count = Form5.DataGridView1.Rows.Count - 1
-        sejou = 0
 
         p_spen = New Pen(Color.Blue)
 
@@ -163,7 +157,6 @@ Partial Friend Class Form1
             GoTo 1000
         End If
 
-        sejou = 1
 
         wbn = "分析データ.csv"
 
@@ -179,7 +172,6 @@ Partial Friend Class Form1
             GoTo 1001
         End If
 
-        sejou = 2
         hh_flg(0) = False
         hh_flg(1) = True
         dlgOpen.Filter = org_f_9
@@ -193,7 +185,6 @@ Partial Friend Class Form1
             Exit Sub
         End If
         LinkLabel15.LinkColor = LinkLabel15.VisitedLinkColor
-        sejou = 3
         ProgressBar1.Minimum = 0
         ProgressBar1.Maximum = groupe_count
         Form5.DataGridView1.ColumnHeadersHeight = 20
@@ -222,7 +213,6 @@ Partial Friend Class Form1
             LinkLabel15.Enabled = True
         End If
 
-        sejou = 4
         Me.Enabled = False
         ProgressBar1.Maximum = groupe_count + 1
         ProgressBar1.Minimum = 0
@@ -234,13 +224,11 @@ Partial Friend Class Form1
             s = 10 - all_count
             If s < 1 Then s = 0
         End If
-        sejou = 5
 
         all_count = all_count + s
 
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-        zip_f = 0
         test_last_file_name = ""
 
         ' HWND_TOPMOST followed by HWND_NOTOPMOST raises the form without leaving it pinned above
@@ -293,7 +281,6 @@ Partial Friend Class Form1
                     s = 10 - all_count - gazou_maisuu
                     If s < f Then GoTo 2
                 End If
-                sejou = 501
             End If
 
             If test_last_file_name = ".zip" Then
@@ -309,7 +296,6 @@ Partial Friend Class Form1
                     s = 10 - all_count - gazou_maisuu
                     If s < f Then GoTo 2
                 End If
-                sejou = 501
 
             End If
 
@@ -325,7 +311,6 @@ Partial Friend Class Form1
                     s = 10 - all_count - gazou_maisuu
                     If s < f Then GoTo 2
                 End If
-                sejou = 5
             End If
 
             disp_seikai_set(True)
@@ -366,12 +351,10 @@ Partial Friend Class Form1
                 g_img = Graphics.FromImage(bmp)
                 get_def_black()
 
-                sejou = 6
                 pctSource.Refresh()
 
                 ProgressBar1.Value = 0
 
-                na_flg = False
                 j = 1
 
                 ' ret from the last angle measurement is kept until the overlay step, where 9898
@@ -476,13 +459,11 @@ Partial Friend Class Form1
                 g_img = Graphics.FromImage(bmp)
                 kekka_su = kekka_su + 1
 
-                sejou = 7
 
 
 
                 For i = 1 To groupe_count
 
-                    sejou = 9000 + i
 
                     ProgressBar1.Value = i
                     If groupe(i, 3) <= 0 Then
@@ -687,7 +668,6 @@ Partial Friend Class Form1
                 ' 24000 up, three rows score all or nothing, worth code − 24000. Zero or less is
                 ' skipped and adds nothing to full marks.
                 For i = 1 To groupe_count
-                    sejou = 20000 + i
                     mx = 1
                     qq = groupe(i, 3)
 
@@ -862,7 +842,6 @@ Partial Friend Class Form1
 
                         font_h.Dispose()
                     End If
-                    zz = PictureBox1.Width / bmp.Width
 
                     If draw_flg = True Then
 
@@ -889,7 +868,6 @@ Partial Friend Class Form1
                         mx = m
                         get_zahyou(mx, n)
 
-                        x1_zahyou = Int(zz * (0.5 + ind_x / 4.5))
                         x2_zahyou = ckx + (x_zahyou - ckx) * 0.9
                         js = Int(ind_x / 12)
                         For m = -js To js

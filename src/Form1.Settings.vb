@@ -12,7 +12,7 @@ Partial Friend Class Form1
         out_folder = doc_folder & "\markuninfo\workspace"
         ' CreateDirectory also creates any missing parent folders.
         If System.IO.Directory.Exists(out_folder) = False Then
-            Dim di As IO.DirectoryInfo = IO.Directory.CreateDirectory(out_folder)
+            IO.Directory.CreateDirectory(out_folder)
         End If
 
         '条件数のイニシャライズ(問題作成処理条件数)
@@ -374,12 +374,7 @@ owari:
         Dim st1 As String
         Dim n As Integer
         Dim i As Boolean() = New Boolean(1) {}  '1バイトデータ
-        Dim f As Date = Date.Now
-        Dim s As String
-        Dim s1 As String
 
-        s = ""
-        s1 = ""
         i(1) = True
         i(0) = False
 
@@ -552,16 +547,8 @@ owari:
     Private Sub folder_set()
         'フォーム１を読み込み
 
-        Dim st As String   'S
-        Dim drv_name As String
-        Dim wkstr1 As String   'S
-        Dim moto_drv As String
-        drv_name = ""
-        wkstr1 = "1"
-        moto_drv = doc_folder
 
 
-        st = doc_folder + "\markuninfo\markuninfo.txt"
         markunifofile_name = doc_folder + "\markuninfo\markuninfo.txt"
         ' On first run the file is created from the current control values, then read back, so
         ' both paths share one format.
@@ -600,7 +587,7 @@ owari:
         Dim f As Date = Date.Now
         Dim c As String
         If evvonix_result_chk(dir) = "無い" Then
-            Dim di As IO.DirectoryInfo = IO.Directory.CreateDirectory(dir)
+            IO.Directory.CreateDirectory(dir)
         End If
 
         ' The brackets are not format specifiers and are copied literally around the time digits.

@@ -20,12 +20,10 @@ Partial Class Form1
 
         Dim k As Integer
 
-        Dim get_angle_flg As Boolean
 
         Dim max_x As Integer
         Dim min_x As Integer
 
-        get_angle_flg = False
 
         ux = 0 : uy = 0 : vx = 0 : vy = 0     '読まれたシートの座標変換等用
 
@@ -230,11 +228,8 @@ Partial Class Form1
 
         Dim vvy As Double
         Dim uux As Double
-        Dim x As Double
         Dim corner_i As Double
         Dim corner_j As Double
-        Dim uuy_one_ko As Double
-        Dim vvy_one_ko As Double
         Dim saikadan_sum As Double
 
 
@@ -381,26 +376,16 @@ err:
         Dim box_i As Double
         Dim box_j As Double
         Dim j As Integer
-        Dim k As Double
 
-        Dim answers(200) As Integer
 
-        Dim id_cnt As Integer
 
 
         Dim vvy As Double
         Dim uux As Double
-        Dim corner_i As Double
-        Dim corner_j As Double
-        Dim uuy_one_ko As Double
-        Dim vvy_one_ko As Double
 
         '20190117 追加
-        Dim id_cnt_ As Double
-        Dim mark_cell_cnt As Integer
         Dim id_mark_flg(hyou_yoko_su + 1) As Integer
         Dim id_mark_check_flg(hyou_yoko_su + 1) As Integer
-        Dim i As Integer
         Dim id_sum As Integer
         Dim box_i_start As Double
         Dim box_i_end As Double
@@ -415,7 +400,6 @@ err:
         Dim R As Integer
         Dim G As Integer
         Dim B As Integer
-        Dim sum As Integer
         Dim sum_box As Integer
 
         vvy = (corner_y(2) - corner_y(1)) / hyou_tate_su
@@ -435,9 +419,7 @@ err:
 
         get_pos_cnt = get_pos_cnt + 1
 
-        mark_cell_cnt = 0
 
-        k = 0
 
         ' Starts 0.3 of a cell left of the grid, where the sheet must be blank.
         box_i = corner_x(2) - 0.3 * uux
@@ -462,7 +444,6 @@ err:
         End If
 
 
-        k = 0
 
         sum_box = 0
 

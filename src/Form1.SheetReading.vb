@@ -167,33 +167,22 @@ Partial Friend Class Form1
     Private Function cell_chk(ByVal cell_x As Integer, ByVal cell_y As Integer, ByVal mark_flg As Boolean) As Integer
         Dim laksa As Double '黒枠に被った面積
         Dim cell_area As Double
-        Dim x1#, x2#, x3#, x4#
-        Dim y1#, y2#, y3#, y4#
+        Dim x1#, x2#
+        Dim y1#, y2#
         Dim seki_x#, seki_y#
         Dim laksa_1#, laksa_2#
 
         Dim w_size As Double
-        Dim tate As Double
-        Dim yoko As Double
-        Dim x#, y#
 
-        Dim kakaku As Double
         Dim myou_ritu As Double
-        Dim myou_size As Integer
 
-        Dim retsu_no As Integer
-        Dim gyou_no As Integer
 
         Dim ritu As Double
         Dim ritu_2 As Double
 
-        Dim hitei_ritu As Double
         Dim komoku As Integer
 
-        Dim vari(4) As Double
 
-        retsu_no = cell_x
-        gyou_no = cell_y
 
         '表の類
         If cell_x = hyou_yoko_su And cell_y = hyou_tate_su Then Return -1
@@ -212,7 +201,6 @@ Partial Friend Class Form1
 
         '角度を求めた場合
         If get_angle_flg Then
-            x = cell_x
             '色々な角度に対応できるようにする
             komoku = 1
             ' Each quadrant of the grid is positioned from its own corner_y entry and step
@@ -367,7 +355,7 @@ Partial Friend Class Form1
     End Function
 
     Private Function get_def_black() As Integer
-        Dim kp As Integer, col_r As Integer, col_g As Integer, col_b As Integer, Data As Drawing.Color
+        Dim kp As Integer, Data As Drawing.Color
         Dim x As Integer, y As Integer, kazu As Integer
         Dim ten(200) As Integer
         Dim r_, g_, b_ As Double
@@ -678,7 +666,6 @@ L0:
     Private Sub open_seikai()
 
         Dim ct As Integer
-        Dim i_nam(2) As String
         dlgOpen.Multiselect = False
         dlgOpen.Filter = org_f_0
         dlgOpen.FileName = org_f_1

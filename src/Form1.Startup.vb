@@ -72,7 +72,7 @@ Partial Friend Class Form1
         ''ワークスペースフォルダ
         out_folder = doc_folder & "\markuninfo\workspace"
         If Not Directory.Exists(out_folder) Then
-            Dim di As DirectoryInfo = Directory.CreateDirectory(out_folder)
+            Directory.CreateDirectory(out_folder)
         End If
         ' Anything left in the workspace from an earlier run is deleted at each start. A failed
         ' delete is ignored.

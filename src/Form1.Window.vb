@@ -4,9 +4,6 @@ Partial Friend Class Form1
 	Inherits System.Windows.Forms.Form
 
 	Private Sub Form1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-		Dim yy, xx As Integer
-        yy = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
-        xx = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
         Panel1.Top = ProgressBar1.Top + (ProgressBar1.Height * 1.2)
 		Panel1.Left = 5
 		' Leaves room on the right for the TabControl's width plus 10% and a 5 px margin, the same
@@ -65,7 +62,6 @@ Partial Friend Class Form1
 	Private Sub end_()
 		On Error Resume Next   '※エラー時、次行へ進む
 		Dim ret As Integer
-		Dim leg(3) As String
 		'プログラム終了
 		'処理状況をini_fileに書くサブルーチン array set読み込み
 		Call markuninfo_file_set()

@@ -292,20 +292,13 @@ Public Class Form6
         HScrollBar1.Hide()
 
 
-        Dim st_flg As Boolean
 
-        st_flg = False
 
 
         flg = False
 
 
         l_groupe_count = Form1.groupe_count
-        If l_groupe_count < 1 Then
-            st_flg = True
-
-
-        End If
 
         ' 画面に表示して、計算
         GroupBox4.Left = Panel2.Left
@@ -584,13 +577,11 @@ Public Class Form6
     End Function
 
     Private Function get_kaitouran_no(ByVal cell As cell_poit) As Integer
-        Dim jjj As Integer
         Dim tate_maisuu As Integer
         Dim iti As Integer
 
         ' 縦の問題数を求める
         tate_maisuu = Val(Form1.TextBox8.Text)
-        jjj = Val(Form1.TextBox9.Text)
 
         get_kaitouran_no = 0
 
@@ -794,7 +785,6 @@ Public Class Form6
 
         Dim xx As Double
         Dim xy As Double
-        Dim y As Double
 
         ' 拡大率を計算
         xx = (pctSource00.Image.Width / pctSource00.Width)
@@ -813,14 +803,6 @@ Public Class Form6
 
         '  余白内にない時は、マークの始まりか?
 
-        Dim y0 As Double
-        Dim x0 As Double
-        Dim dx As Double
-
-        y0 = (Form1.corner_y(2) - Form1.corner_y(1)) / Val(Form1.TextBox8.Text)
-        dx = (Form1.corner_x(4) - Form1.corner_x(1)) / Val(Form1.TextBox9.Text)
-        x0 = (xx * e_x - (Form1.corner_x(1) + Form1.corner_x(2)) / 2) / dx
-        y = (xy * e_y - (Form1.corner_y(1) + Form1.corner_y(4)) / 2) / y0
 
         ' cell座標
         start_cell = get_no_of_cell(e_x, e_y)
@@ -1314,7 +1296,6 @@ Public Class Form6
     Private Sub pctSource00_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pctSource00.MouseUp
 
         Dim groupe_info(333, 3) As Integer
-        Dim jouken_order(20) As Integer
         Dim msgbox_dat As Integer
 
 
