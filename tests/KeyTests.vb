@@ -54,7 +54,7 @@ Public Class KeyTests
 
     <Fact>
     Public Sub White_level_is_taken_from_the_brightest_samples_past_a_dark_title()
-        Dim bmp = Sheets.Draw(KeyTests.KeyRows, "12345")
+        Dim bmp = Sheets.Draw(KeyRows, "12345")
         Using g = Graphics.FromImage(bmp)
             g.FillRectangle(Brushes.Black, 0, 10, 390, 20)
         End Using
